@@ -132,11 +132,11 @@ Public Class ColorTool9
         Dim frmCT As New frmColorTool
 
         ' Assigned before ShowDialog so the form has the application from the start.
-        frmCT.app = m_app
+        frmCT.ApplicationHook(m_app) = m_app
 
         frmCT.ShowDialog()
 
-        SetWindowLong(frmCT.Handle.ToInt32(), -8, m_app.hwnd)
+        frmColorTool.SetWindowLong(frmCT.Handle.ToInt32(), -8, m_app.hwnd)
 
 
     End Sub

@@ -370,6 +370,60 @@ skip:
 
     End Sub
 
+    ''' <summary>
+    ''' The ten swatch labels in class order.
+    ''' </summary>
+    Private Function swatches() As Label()
+        Return New Label() {Label1, Label2, Label3, Label4, Label5, Label6, Label7, Label8, Label9, Label10}
+    End Function
+
+    ''' <summary>
+    ''' Colours Label1 to LabelN from the colour table of the class count N that getRamp filled:
+    ''' entry k, "class,red,green,blue", goes to Label k+1. A count outside 3 to 10 changes nothing.
+    ''' </summary>
+    Sub splitcolors(ByVal count As String)
+        Try
+            Dim table As String()
+            Select Case count
+                Case "3" : table = color3
+                Case "4" : table = color4
+                Case "5" : table = color5
+                Case "6" : table = color6
+                Case "7" : table = color7
+                Case "8" : table = color8
+                Case "9" : table = color9
+                Case "10" : table = color10
+                Case Else : Exit Sub
+            End Select
+            Dim labels As Label() = swatches()
+            Dim parts As String()
+            For k As Integer = 0 To table.Length - 1
+                parts = Split(table(k), ",")
+                labels(k).BackColor = Color.FromArgb(CInt(parts(1)), CInt(parts(2)), CInt(parts(3)))
+            Next
+        Catch ex As Exception
+            Debug.WriteLine("ERR-splitcolors " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows Label1 to LabelN for the class count N and hides the others. A count outside 3 to 10
+    ''' changes nothing.
+    ''' </summary>
+    Sub hideColors(ByVal count As String)
+        Try
+            Select Case count
+                Case "3", "4", "5", "6", "7", "8", "9", "10"
+                    Dim labels As Label() = swatches()
+                    For k As Integer = 0 To labels.Length - 1
+                        labels(k).Visible = k < CInt(count)
+                    Next
+            End Select
+        Catch ex As Exception
+            Debug.WriteLine("ERR-hideColors " & ex.Message)
+        End Try
+    End Sub
+
     Private Sub showpink()
         Try
             ' Colors are compared by ARGB because Color equality also compares how the color was

@@ -86,7 +86,6 @@ namespace ESRI.ArcGIS.GeoDatabaseUI
 	/// <summary>
 	/// Delegates for Event Handling for TableView.
 	/// </summary>
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void ITableViewEvents_OnCellMoveEventHandler([In, MarshalAs(UnmanagedType.Interface)] ESRI.ArcGIS.Geodatabase.IRow pRow, [In] int fieldPos);
 
@@ -94,7 +93,6 @@ namespace ESRI.ArcGIS.GeoDatabaseUI
     /// Like the other event delegates here, this one is hidden from COM. It only gives managed
     /// handlers a typed signature that matches the event method.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void ITableViewEvents_OnSelectToggleEventHandler();
 
@@ -205,21 +203,18 @@ namespace ESRI.ArcGIS.GeoDatabaseUI
 	/// Delegates for Event Handling for VersionManager.
 	/// </summary>
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
 	public delegate void IVersionManagerEvents_OnVersionCreatedEventHandler([In, MarshalAs(UnmanagedType.Interface)] ESRI.ArcGIS.Geodatabase.IVersion vers);
 
     /// <summary>
     /// Its parameters match IVersionManagerEvents.OnVersionDeleted so that handlers can be bound to
     /// that event.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void IVersionManagerEvents_OnVersionDeletedEventHandler([In, MarshalAs(UnmanagedType.Interface)] ESRI.ArcGIS.Geodatabase.IVersion vers);
 
 	/// <summary>
 	/// Its parameters match IVersionManagerEvents.OnVersionRenamed.
 	/// </summary>
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ComVisible(false)]
 	public delegate void IVersionManagerEvents_OnVersionRenamedEventHandler([In, MarshalAs(UnmanagedType.Interface)] ESRI.ArcGIS.Geodatabase.IVersion vers);
 
