@@ -412,7 +412,7 @@ Public Class AddValuesfrm
             Dim temp1 As New Array
             Dim temp2 As New Array
             Dim input As String = "hi"
-            Dim objReader As New System.IO.StreamReader("c:/ctp_data/unique.ctp")
+            Dim objReader As New System.IO.StreamReader("C:\ctp_data\unique.ctp")
             While 1 > 0
                 input = objReader.ReadLine
                 ' ReadLine returns Nothing at end of file, which compares equal to "". An empty

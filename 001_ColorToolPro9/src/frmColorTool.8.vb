@@ -41,7 +41,7 @@ Partial Public Class frmColorTool
                 ' list, and so does end of file, because ReadLine returns Nothing there and
                 ' Nothing = "" is True in VB. With an odd line count the last value gets a Nothing
                 ' label.
-                myreader = New System.IO.StreamReader("c:/ctp_data/unique.ctp")
+                myreader = New System.IO.StreamReader("C:\ctp_data\unique.ctp")
                 ''Read a line of text
                 Do
                     myline = myreader.ReadLine()

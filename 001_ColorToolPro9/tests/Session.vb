@@ -1,0 +1,132 @@
+Imports System.Reflection
+
+''' <summary>
+''' Runs the ColorTool command as the host program does (ArcMap stand-in: document from layer
+''' files, OnCreate, then the modal OnClick) and drives the dialogs it opens: each step waits for
+''' a dialog of its kind to show, then acts on it. Message boxes are answered the same way.
+''' </summary>
+Public Class Session
+    Public ReadOnly App As ArcMap.Application
+    Public ReadOnly Folder As String
+    ''' <summary>The text of each message box answered, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    Private ReadOnly steps As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private failure As Exception
+    Private lastProgress As DateTime
+
+    ''' <summary>Layers are written to CSV files in a fresh folder, which is also the working folder.</summary>
+    Public Sub New(ByVal layers As String(), ByVal ParamArray args As String())
+        Folder = Path.Combine(Path.GetTempPath(), "ctp-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        Environment.CurrentDirectory = Folder
+        For i As Integer = 0 To layers.Length - 1 Step 2
+            File.WriteAllText(layers(i) & ".csv", layers(i + 1))
+        Next
+        StyleGallery.Clear()
+        App = ArcMap.Program.Build(args)
+    End Sub
+
+    Public Function Layer(ByVal name As String, Optional ByVal map As Integer = 0) As FeatureLayer
+        Dim maps As IMaps = App.MxDocument.Maps
+        For i As Integer = 0 To maps(map).LayerCount - 1
+            If maps(map).Layer(i).Name = name Then Return maps(map).Layer(i)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Acts on the next dialog of type T to show.</summary>
+    Public Function Dialog(Of T As Form)(ByVal action As Action(Of T)) As Session
+        steps.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(
+            Function(f) TypeOf f Is T, Sub(f) action(CType(f, T))))
+        Return Me
+    End Function
+
+    ''' <summary>Answers the next message box with the given button.</summary>
+    Public Function Answer(ByVal result As DialogResult) As Session
+        steps.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(
+            Function(f) f.GetType().Name = "MessageBoxForm",
+            Sub(f)
+                Messages.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = result
+            End Sub))
+        Return Me
+    End Function
+
+    ''' <summary>Answers the next input box with the given text.</summary>
+    Public Function Type(ByVal text As String) As Session
+        steps.Enqueue(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(
+            Function(f) f.GetType().Assembly IsNot GetType(ColorTool9).Assembly AndAlso f.Controls.OfType(Of TextBox).Any(),
+            Sub(f)
+                f.Controls.OfType(Of TextBox).First().Text = text
+                f.DialogResult = DialogResult.OK
+            End Sub))
+        Return Me
+    End Function
+
+    ''' <summary>Starts the command and returns when its dialog has closed and every step ran.</summary>
+    Public Function Run() As Session
+        Dim command As New ColorTool9
+        command.OnCreate(App)
+        lastProgress = DateTime.Now
+        Watch()
+        command.OnClick()
+        If failure IsNot Nothing Then Throw New Exception("A step failed: " & failure.Message, failure)
+        Assert.True(steps.Count = 0, steps.Count & " step(s) found no dialog to act on")
+        Return Me
+    End Function
+
+    ''' <summary>
+    ''' One timer for each level of modal dialogs: a step that opens another dialog blocks in it,
+    ''' so the next step is taken by a fresh timer.
+    ''' </summary>
+    Private Sub Watch()
+        Dim timer As New Timer With {.Interval = 25}
+        AddHandler timer.Tick,
+            Sub()
+                handled.RemoveWhere(Function(f) Not f.Visible)
+                If steps.Count = 0 OrElse failure IsNot Nothing Then
+                    If (DateTime.Now - lastProgress).TotalSeconds > 20 Then CloseAll(timer)
+                    Return
+                End If
+                Dim form As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(
+                    Function(f) f.Visible AndAlso Not handled.Contains(f) AndAlso steps.Peek().Key(f))
+                If form Is Nothing Then
+                    If (DateTime.Now - lastProgress).TotalSeconds > 20 Then
+                        failure = New TimeoutException("No dialog came for the next step")
+                        CloseAll(timer)
+                    End If
+                    Return
+                End If
+                timer.Stop()
+                handled.Add(form)
+                lastProgress = DateTime.Now
+                Dim stepAction As Action(Of Form) = steps.Dequeue().Value
+                Watch()
+                Try
+                    stepAction(form)
+                Catch ex As Exception
+                    If failure Is Nothing Then failure = ex
+                    CloseAll(Nothing)
+                End Try
+                lastProgress = DateTime.Now
+            End Sub
+        timer.Start()
+    End Sub
+
+    Private Sub CloseAll(ByVal timer As Timer)
+        If timer IsNot Nothing Then timer.Stop()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
+            f.DialogResult = DialogResult.Cancel
+            f.Close()
+        Next
+    End Sub
+
+    ''' <summary>What the host prints after the command: renderers, ramps and legend.</summary>
+    Public Function Report() As String
+        Dim output As New StringWriter
+        ArcMap.Program.Report(App, output)
+        Return output.ToString()
+    End Function
+End Class

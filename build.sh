@@ -1,0 +1,19 @@
+#!/bin/bash
+# Installs what the build needs, builds every part for net48 and runs all tests under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+
+if ! dpkg -s mono-complete xvfb xauth gcc >/dev/null 2>&1; then
+    apt-get update -qq
+    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth gcc >/dev/null
+fi
+
+dotnet build ColorTool.slnx -nologo -v q
+
+echo "== Part 2 example"
+mono 002_ESRIArcGISGeoDatabaseUI/example/bin/Debug/net48/TableCallbackExample.exe
+
+echo "== Tests"
+packages=$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')
+xvfb-run -a mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+    001_ColorToolPro9/tests/bin/Debug/net48/ColorToolPro9.Tests.dll -noshadow
