@@ -49,7 +49,7 @@ Public Class Session
             Function(f) f.GetType().Name = "MessageBoxForm",
             Sub(f)
                 Messages.Add(f.Text & ": " & CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                f.DialogResult = result
+                Dismiss(f, result)
             End Sub))
         Return Me
     End Function
@@ -60,7 +60,7 @@ Public Class Session
             Function(f) f.GetType().Assembly IsNot GetType(ColorTool9).Assembly AndAlso f.Controls.OfType(Of TextBox).Any(),
             Sub(f)
                 f.Controls.OfType(Of TextBox).First().Text = text
-                f.DialogResult = DialogResult.OK
+                Dismiss(f, DialogResult.OK)
             End Sub))
         Return Me
     End Function
@@ -118,9 +118,17 @@ Public Class Session
     Private Sub CloseAll(ByVal timer As Timer)
         If timer IsNot Nothing Then timer.Stop()
         For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-            f.DialogResult = DialogResult.Cancel
-            f.Close()
+            Dismiss(f, DialogResult.Cancel)
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Ends a dialog with the given result. It is hidden first: under Mono a dialog closed by its
+    ''' modal loop waits forever for the window's unmap when it was not hidden from an event.
+    ''' </summary>
+    Private Shared Sub Dismiss(ByVal f As Form, ByVal result As DialogResult)
+        f.Hide()
+        If f.Modal Then f.DialogResult = result Else f.Close()
     End Sub
 
     ''' <summary>What the host prints after the command: renderers, ramps and legend.</summary>
