@@ -71,6 +71,9 @@ Partial Public Class frmColorTool
 
     Private Sub frmColorTool_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Try
+            ' Hidden first: under Mono, Finalize destroys the window, and the close that follows
+            ' would then wait forever for it to be hidden.
+            Me.Hide()
             MyBase.Finalize()
         Catch ex As Exception
             Debug.WriteLine("ERR-ColorTool_Closed " & ex.Message)

@@ -25,6 +25,8 @@ Partial Public Class frmColorTool
         colortypes = New String(34) {}
         colornum = New Integer(34) {}
         fieldtype = New ESRI.ArcGIS.esriSystem.Array
+        'Set until the load handler has filled every list.
+        setup = True
     End Sub
 
     'Form overrides dispose to clean up the component list.
