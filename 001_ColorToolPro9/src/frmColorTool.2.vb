@@ -41,6 +41,7 @@ Partial Public Class frmColorTool
                 ComboBox8.Items.Add(">=")
                 ComboBox8.Items.Add(">")
                 ComboBox8.Items.Add("<>")
+                setup = True
                 LayerBoxSetup()
                 classifySetup()
                 precsetup()
@@ -71,7 +72,8 @@ Partial Public Class frmColorTool
 
     Private Sub frmColorTool_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Try
-            MyBase.Finalize()
+            ' Not finalized here: under Mono that destroyed the window before Close hid it, and
+            ' the close never ended.
         Catch ex As Exception
             Debug.WriteLine("ERR-ColorTool_Closed " & ex.Message)
         End Try

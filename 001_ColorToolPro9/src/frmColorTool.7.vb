@@ -119,7 +119,7 @@ Partial Public Class frmColorTool
             pMap = pMxDoc.Maps(i)
             featLayer = pMap.Layer(j)
             If featLayer.DisplayFeatureClass.ShapeType.ToString <> "esriGeometryPolygon" Then
-                If MsgBox("ColorTool is currently only designed to support Polyline geometries." & vbCrLf & _
+                If MsgBox("ColorTool is currently only designed to support Polygon geometries." & vbCrLf & _
                             "The currently selected layer is an '" & featLayer.DisplayFeatureClass.ShapeType.ToString & "' type." & vbCrLf & _
                             "The results may be unexpected if you proceed.", MsgBoxStyle.OkCancel, "Warning") = MsgBoxResult.Cancel Then
                     ' Cancel is the only way out before applying. Any exception in this block is
