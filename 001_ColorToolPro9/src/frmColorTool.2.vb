@@ -41,6 +41,7 @@ Partial Public Class frmColorTool
                 ComboBox8.Items.Add(">=")
                 ComboBox8.Items.Add(">")
                 ComboBox8.Items.Add("<>")
+                setup = True
                 LayerBoxSetup()
                 classifySetup()
                 precsetup()
