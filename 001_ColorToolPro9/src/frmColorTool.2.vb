@@ -69,14 +69,6 @@ Partial Public Class frmColorTool
         End Set
     End Property
 
-    Private Sub frmColorTool_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
-        Try
-            MyBase.Finalize()
-        Catch ex As Exception
-            Debug.WriteLine("ERR-ColorTool_Closed " & ex.Message)
-        End Try
-    End Sub
-
 
     Private Function CheckLayers(Optional ByVal first As Boolean = True) As Boolean
         Try
