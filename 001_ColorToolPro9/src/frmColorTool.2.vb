@@ -41,6 +41,7 @@ Partial Public Class frmColorTool
                 ComboBox8.Items.Add(">=")
                 ComboBox8.Items.Add(">")
                 ComboBox8.Items.Add("<>")
+                setup = True
                 LayerBoxSetup()
                 classifySetup()
                 precsetup()
@@ -326,6 +327,7 @@ Partial Public Class frmColorTool
 
             ComboBox1.Items.Clear()
             ComboBox7.Items.Clear()
+            fieldtype.RemoveAll()
 
             addLayerFields(map.Layer(item))
 

@@ -13,6 +13,7 @@ Public Class Session
 
     Private ReadOnly steps As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private ReadOnly handled As New HashSet(Of Form)
+    Private ReadOnly timers As New List(Of Timer)
     Private failure As Exception
     Private lastProgress As DateTime
 
@@ -72,6 +73,7 @@ Public Class Session
         lastProgress = DateTime.Now
         Watch()
         command.OnClick()
+        timers.ForEach(Sub(t) t.Dispose())
         If failure IsNot Nothing Then Throw New Exception("A step failed: " & failure.Message, failure)
         Assert.True(steps.Count = 0, steps.Count & " step(s) found no dialog to act on")
         Return Me
@@ -79,15 +81,17 @@ Public Class Session
 
     ''' <summary>
     ''' One timer for each level of modal dialogs: a step that opens another dialog blocks in it,
-    ''' so the next step is taken by a fresh timer.
+    ''' so the next step is taken by a fresh timer. After a failure, or 20 s without progress, the
+    ''' topmost form is closed on each tick, so nested modal loops end one at a time.
     ''' </summary>
     Private Sub Watch()
         Dim timer As New Timer With {.Interval = 25}
+        timers.Add(timer)
         AddHandler timer.Tick,
             Sub()
                 handled.RemoveWhere(Function(f) Not f.Visible)
                 If steps.Count = 0 OrElse failure IsNot Nothing Then
-                    If (DateTime.Now - lastProgress).TotalSeconds > 20 Then CloseAll(timer)
+                    If failure IsNot Nothing OrElse (DateTime.Now - lastProgress).TotalSeconds > 20 Then CloseTop()
                     Return
                 End If
                 Dim form As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(
@@ -95,7 +99,7 @@ Public Class Session
                 If form Is Nothing Then
                     If (DateTime.Now - lastProgress).TotalSeconds > 20 Then
                         failure = New TimeoutException("No dialog came for the next step")
-                        CloseAll(timer)
+                        CloseTop()
                     End If
                     Return
                 End If
@@ -108,19 +112,17 @@ Public Class Session
                     stepAction(form)
                 Catch ex As Exception
                     If failure Is Nothing Then failure = ex
-                    CloseAll(Nothing)
                 End Try
                 lastProgress = DateTime.Now
             End Sub
         timer.Start()
     End Sub
 
-    Private Sub CloseAll(ByVal timer As Timer)
-        If timer IsNot Nothing Then timer.Stop()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToList()
-            f.DialogResult = DialogResult.Cancel
-            f.Close()
-        Next
+    Private Sub CloseTop()
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(o) o.Visible)
+        If f Is Nothing Then Return
+        f.DialogResult = DialogResult.Cancel
+        f.Close()
     End Sub
 
     ''' <summary>What the host prints after the command: renderers, ramps and legend.</summary>
