@@ -256,10 +256,9 @@ Partial Public Class frmColorTool
                 m_map = m_doc.Maps(j)
                 For i = 0 To m_map.LayerCount - 1
                     ' Layers of all maps are compared in order against the list, using a running
-                    ' index across frames. The first mismatch stops the scan. If the maps hold
-                    ' more layers than the list, the indexer throws and the function returns False
-                    ' without rebuilding the dialog.
-                    If m_map.Layer(i).Name <> ListBox1.Items.Item(count) Then
+                    ' index across frames. The first mismatch stops the scan, and so does a layer
+                    ' beyond the end of the list.
+                    If count >= ListBox1.Items.Count OrElse m_map.Layer(i).Name <> ListBox1.Items.Item(count) Then
                         'allows initial conditions to be handled
                         isgood = False
                         GoTo skip

@@ -414,6 +414,9 @@ Partial Public Class frmColorTool
             readName = ReadingDB.ReadLine()
             Button5.Tag = ReadingDB.ReadLine()
             readfile = ReadingDB.ReadLine()
+            ' A file cut short ends before this line. The reads above then gave Nothing, which CInt
+            ' takes as 0 without failing.
+            If readfile Is Nothing Then Throw New EndOfStreamException("C:\ctp_data\prev.ctp")
             ' The lines after "false" are never read, so the "none" placeholders written by
             ' saveCurrent are ignored.
             If StrComp(readfile, "false") <> 0 Then
