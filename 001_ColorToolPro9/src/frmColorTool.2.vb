@@ -330,6 +330,7 @@ Partial Public Class frmColorTool
 
             ComboBox1.Items.Clear()
             ComboBox7.Items.Clear()
+            fieldtype.RemoveAll()
 
             addLayerFields(map.Layer(item))
 
