@@ -72,10 +72,8 @@ Partial Public Class frmColorTool
 
     Private Sub frmColorTool_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Try
-            ' Hidden first: under Mono, Finalize destroys the window, and the close that follows
-            ' would then wait forever for it to be hidden.
-            Me.Hide()
-            MyBase.Finalize()
+            ' Not finalized here: under Mono, Finalize destroys the window before the close has
+            ' hidden it, and the close then never ends.
         Catch ex As Exception
             Debug.WriteLine("ERR-ColorTool_Closed " & ex.Message)
         End Try

@@ -20,4 +20,19 @@ Public Class OpenDialogTests
         Assert.Equal({"NAME", "LEN"}, fields)
     End Sub
 
+    <Fact>
+    Public Sub WithNoLayersRunsAddDataAndClosesWhenThereAreStillNone()
+        Dim s As New Session({"beta", "VAL:Double" & vbLf & "1"}, "--add", "beta.csv")
+        Dim layers As String()
+        s.Dialog(Of frmColorTool)(
+            Sub(f)
+                layers = f.ListBox1.Items.Cast(Of String).ToArray()
+                f.Button4.PerformClick()
+            End Sub).Run()
+        Assert.Equal({"beta"}, layers)
+
+        Dim empty As Session = New Session({}).Run()
+        Assert.Equal(0, empty.App.MxDocument.Maps(0).LayerCount)
+    End Sub
+
 End Class
