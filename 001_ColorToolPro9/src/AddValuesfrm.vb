@@ -168,8 +168,9 @@ Public Class AddValuesfrm
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         writeToFile()
         ColorTool.ComboBox5.Text = ListBox1.Items.Count
-        ' Hidden, not closed, so the instance and its lists survive for the next showing.
-        Me.Hide()
+        ' Ends the modal showing; the instance and its lists survive for the next showing. A plain
+        ' Hide leaves the main form disabled under Mono, which re-enables it only on FormClosed.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     ''' <summary>
@@ -177,7 +178,7 @@ Public Class AddValuesfrm
     ''' getlist must run first because addvalue looks values up in ListBox3 and Open.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
         getlist()
         RecallFromFile()
     End Sub
@@ -453,7 +454,7 @@ Public Class AddValuesfrm
         Try
             RichTextBox1.Text = ""
             For i = 0 To ListBox1.Items.Count - 1
-                RichTextBox1.Text += ListBox1.Items.Item(i) + Chr(13)
+                RichTextBox1.Text += ListBox1.Items.Item(i) + vbNewLine
             Next
         Catch ex As Exception
             Debug.WriteLine("ERR-AV_updaterichtextbox " & ex.Message)

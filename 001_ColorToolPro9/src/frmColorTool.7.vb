@@ -386,6 +386,9 @@ Partial Public Class frmColorTool
                 ' stays hidden until OK or Apply.
                 If displayUVRform = True Then
 
+                    ' Without unique.ctp the values form falls back to loadPrevious, which restores
+                    ' prev.ctp. Saving first keeps that from undoing the choice of Unique Values.
+                    saveCurrent()
                     myvalfrm.ShowDialog()
                     myvalfrm.writeToFile()
 
