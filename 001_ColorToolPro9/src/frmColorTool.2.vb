@@ -13,7 +13,7 @@ Partial Public Class frmColorTool
     Private colornum As Integer()
     Private numcolors As Integer
     Private fieldtype As ESRI.ArcGIS.esriSystem.Array
-    Friend setup As Boolean = True
+    Friend setup As Boolean
     Private myvalfrm As AddValuesfrm
 
     Public Declare Ansi Function SetWindowLong Lib "user32" Alias "SetWindowLongA" (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
