@@ -1,9 +1,9 @@
 ''' <summary>
 ''' Keeps the controls added to it scrolled together: when one of them scrolls, the others follow
 ''' to the same top row. Windows messages don't exist under Mono, and a list box raises no scroll
-''' event, so a timer compares each control's top row with the last one seen for it: a control
-''' whose own row changed leads and the others follow. (Mono's rich text box reports the same row
-''' whatever its scroll, so there it only follows.)
+''' event, so a timer compares each list box's top row with the last one seen for it: a list box
+''' whose top row changed leads and the others follow. A text box only follows, as Mono's rich text
+''' box reports the same row whatever its scroll.
 ''' </summary>
 Public Class clsRTFScrollSync
 
@@ -20,14 +20,6 @@ Public Class clsRTFScrollSync
         m_controls.Add(ctrl)
         m_timer.Enabled = True
     End Sub
-
-    Private Function TopRow(ByVal ctrl As Control) As Integer
-        If TypeOf ctrl Is ListBox Then
-            Return CType(ctrl, ListBox).TopIndex
-        End If
-        Dim box As TextBoxBase = ctrl
-        Return box.GetLineFromCharIndex(box.GetCharIndexFromPosition(New Point(1, 1)))
-    End Function
 
     Private Sub ScrollTo(ByVal ctrl As Control, ByVal row As Integer)
         If TypeOf ctrl Is ListBox Then
@@ -47,17 +39,15 @@ Public Class clsRTFScrollSync
             If ScrollBarToSync = ScrollBars.None Then Exit Sub
             Dim row As Integer
             For Each ctrl As Control In m_controls
-                If Not ctrl.IsHandleCreated Then Continue For
-                row = TopRow(ctrl)
+                If Not TypeOf ctrl Is ListBox Then Continue For
+                row = CType(ctrl, ListBox).TopIndex
                 If m_seen.ContainsKey(ctrl) AndAlso m_seen(ctrl) <> row Then
                     For Each other As Control In m_controls
-                        If other IsNot ctrl AndAlso other.IsHandleCreated Then
+                        If other IsNot ctrl Then
                             ScrollTo(other, row)
-                            m_seen(other) = TopRow(other)
+                            If TypeOf other Is ListBox Then m_seen(other) = CType(other, ListBox).TopIndex
                         End If
                     Next
-                    m_seen(ctrl) = row
-                    Exit For
                 End If
                 m_seen(ctrl) = row
             Next
