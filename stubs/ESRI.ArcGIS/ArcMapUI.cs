@@ -95,7 +95,7 @@ namespace ESRI.ArcGIS.ArcMapUI
         public IActiveView ActiveView { get { return dataView; } }
         public IPageLayout PageLayout { get { return pageLayout; } }
         public ICommandBars CommandBars { get { return commandBars; } }
-        public int ContentsUpdates { get; private set; }
-        public void UpdateContents() { ContentsUpdates++; }
+        // The table of contents reads the layers as they are, so there is nothing to update.
+        public void UpdateContents() { }
     }
 }

@@ -24,7 +24,6 @@ namespace ESRI.ArcGIS.Carto
 
     public interface IFeatureLayer : ILayer
     {
-        IFeatureClass FeatureClass { get; }
     }
 
     public interface IGeoFeatureLayer : IFeatureLayer
@@ -47,7 +46,6 @@ namespace ESRI.ArcGIS.Carto
         public string Name { get; set; }
         public bool Cached { get; set; }
         public IFeatureRenderer Renderer { get; set; }
-        public IFeatureClass FeatureClass { get { return Class; } }
         public IFeatureClass DisplayFeatureClass { get { return Class; } }
         public ITable DisplayTable { get { return Class; } }
         public IFields Fields { get { return Class.Fields; } }
@@ -117,7 +115,6 @@ namespace ESRI.ArcGIS.Carto
     {
         IGraphicsContainer GraphicsContainer { get; }
         IScreenDisplay ScreenDisplay { get; }
-        int RefreshCount { get; }
         void Refresh();
         void PartialRefresh(esriViewDrawPhase phase, object data, IEnvelope envelope);
     }
@@ -135,9 +132,9 @@ namespace ESRI.ArcGIS.Carto
 
         public IGraphicsContainer GraphicsContainer { get { return this; } }
         public IScreenDisplay ScreenDisplay { get { return display; } }
-        public int RefreshCount { get; private set; }
-        public void Refresh() { RefreshCount++; }
-        public void PartialRefresh(esriViewDrawPhase phase, object data, IEnvelope envelope) { RefreshCount++; }
+        // Nothing is drawn here: the host stand-in has no screen to refresh.
+        public void Refresh() { }
+        public void PartialRefresh(esriViewDrawPhase phase, object data, IEnvelope envelope) { }
         public void AddElement(IElement element, int zorder) { elements.Add(element); }
         public void Reset() { position = 0; }
         public IElement Next() { return position < elements.Count ? elements[position++] : null; }
@@ -219,7 +216,6 @@ namespace ESRI.ArcGIS.Carto
     public interface ILegendInfo
     {
         bool SymbolsAreGraduated { get; set; }
-        int LegendGroupCount { get; }
         ILegendGroup LegendGroup(int index);
     }
 
@@ -275,7 +271,6 @@ namespace ESRI.ArcGIS.Carto
         public IUID Method { get; set; }
         public bool ShowClassGaps { get; set; }
         public bool SymbolsAreGraduated { get; set; }
-        public int LegendGroupCount { get { return 1; } }
         public ILegendGroup LegendGroup(int index) { return group; }
         public string ExclusionClause { get; set; }
         public string ExclusionLabel { get; set; }
@@ -330,7 +325,6 @@ namespace ESRI.ArcGIS.Carto
         public IndexedProperty<int, string> Field { get; private set; }
         public string ColorScheme { get; set; }
         public bool SymbolsAreGraduated { get; set; }
-        public int LegendGroupCount { get { return 1; } }
         public ILegendGroup LegendGroup(int index) { return group; }
 
         IEnumerable<string> ILegendLabels.LegendLabels()

@@ -36,10 +36,6 @@ namespace ESRI.ArcGIS.Display
         }
     }
 
-    public class RgbColorClass : RgbColor
-    {
-    }
-
     public interface ISymbol
     {
     }
@@ -64,9 +60,7 @@ namespace ESRI.ArcGIS.Display
 
     public enum esriSimpleFillStyle
     {
-        esriSFSSolid = 0,
-        esriSFSNull = 1,
-        esriSFSHollow = 1
+        esriSFSSolid = 0
     }
 
     public interface IFillSymbol : ISymbol
@@ -132,7 +126,6 @@ namespace ESRI.ArcGIS.Display
     {
         int NumberOfRamps { get; }
         void AddRamp(IColorRamp ramp);
-        IColorRamp Ramp(int index);
     }
 
     public class MultiPartColorRamp : IMultiPartColorRamp
@@ -142,7 +135,6 @@ namespace ESRI.ArcGIS.Display
         public string Name { get; set; }
         public int Size { get; set; }
         public int NumberOfRamps { get { return parts.Count; } }
-        public IColorRamp Ramp(int index) { return parts[index]; }
 
         /// <summary>Keeps a copy of the part, so the caller may reuse its ramp for the next part.</summary>
         public void AddRamp(IColorRamp ramp)

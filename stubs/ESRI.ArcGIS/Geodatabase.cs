@@ -94,11 +94,6 @@ namespace ESRI.ArcGIS.Geodatabase
         string WhereClause { get; set; }
     }
 
-    public class QueryFilter : IQueryFilter
-    {
-        public string WhereClause { get; set; }
-    }
-
     public interface ITable
     {
         IFields Fields { get; }

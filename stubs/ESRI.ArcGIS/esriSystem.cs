@@ -45,20 +45,8 @@ namespace ESRI.ArcGIS.esriSystem
     public interface ISet
     {
         int Count { get; }
-        void Add(object unk);
         void Reset();
         object Next();
-    }
-
-    public class Set : ISet
-    {
-        private readonly List<object> items = new List<object>();
-        private int position;
-
-        public int Count { get { return items.Count; } }
-        public void Add(object unk) { items.Add(unk); }
-        public void Reset() { position = 0; }
-        public object Next() { return position < items.Count ? items[position++] : null; }
     }
 
     public interface IUID
