@@ -4,15 +4,6 @@ Public Class ExclusionTests
     Private Const Parcels As String = "NAME:String,VAL:Double" & vbLf & "a,-50" & vbLf & "b,0" & vbLf & "c,20" & vbLf &
         "d,40" & vbLf & "e,60" & vbLf & "f,80" & vbLf & "O'Hara,1000"
 
-    ''' <summary>Picks item text in a list box or combo box as a user would.</summary>
-    Private Shared Sub Pick(ByVal box As ListControl, ByVal text As String)
-        If TypeOf box Is ComboBox Then
-            CType(box, ComboBox).SelectedIndex = CType(box, ComboBox).Items.IndexOf(text)
-        Else
-            CType(box, ListBox).SelectedIndex = CType(box, ListBox).Items.IndexOf(text)
-        End If
-    End Sub
-
     <Fact>
     Public Sub AddQuotesTextValuesAndApplyLeavesTheMatchingRowsOutOfTheBreaks()
         ' The layer is chosen after another whose fields come in another order, so the field types

@@ -5,10 +5,6 @@ Public Class RecallTests
         "45" & vbLf & "50" & vbLf & "60" & vbLf & "70" & vbLf & "85" & vbLf & "90" & vbLf & "100"
     Private Const Prev As String = "C:\ctp_data\prev.ctp"
 
-    Private Shared Sub Pick(ByVal box As ComboBox, ByVal text As String)
-        box.SelectedIndex = box.Items.IndexOf(text)
-    End Sub
-
     ''' <summary>Method, class count, scheme, decimals and ramp direction as the dialog shows them.</summary>
     Private Shared Function Shown(ByVal f As frmColorTool) As String
         Return String.Join("|", f.ComboBox2.Text, f.ComboBox5.Text, f.ComboBox3.Text, f.ComboBox6.Text, f.Button3.Tag)

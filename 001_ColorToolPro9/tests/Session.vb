@@ -139,3 +139,15 @@ Public Class Session
         Return output.ToString()
     End Function
 End Class
+
+''' <summary>What the tests do to the dialogs' controls, as a user would.</summary>
+Public Module Controls
+    ''' <summary>Picks item text in a list box or combo box.</summary>
+    Public Sub Pick(ByVal box As ListControl, ByVal text As String)
+        If TypeOf box Is ComboBox Then
+            CType(box, ComboBox).SelectedIndex = CType(box, ComboBox).Items.IndexOf(text)
+        Else
+            CType(box, ListBox).SelectedIndex = CType(box, ListBox).Items.IndexOf(text)
+        End If
+    End Sub
+End Module
