@@ -123,6 +123,9 @@ Public Class AddValuesfrm
             For i = 0 To ListBox3.Items.Count - 1
                 ListBox3.SetSelected(i, True)
             Next
+            ' Selecting scrolled the list to its end; back at the top, removing its rows leaves
+            ' no top row past them, which Mono would paint and throw on.
+            ListBox3.TopIndex = 0
             addValues()
             UpdateRichTextBox()
         Catch ex As Exception
