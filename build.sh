@@ -3,9 +3,9 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 
-if ! dpkg -s mono-complete xvfb xauth gcc >/dev/null 2>&1; then
+if ! dpkg -s mono-complete xvfb xauth gcc fp-utils >/dev/null 2>&1; then
     apt-get update -qq
-    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth gcc >/dev/null
+    DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb xauth gcc fp-utils >/dev/null
 fi
 
 dotnet build ColorTool.slnx -nologo -v q
