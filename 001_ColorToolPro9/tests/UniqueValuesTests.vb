@@ -3,8 +3,10 @@ Public Class UniqueValuesTests
 
     <Fact>
     Public Sub ChosenValuesLabelsAndOrderBecomeTheUniqueValueRenderer()
+        ' More values than the lists show: ">>" moves the rest across after the chosen three.
+        Dim others As String() = Enumerable.Range(10, 40).Select(Function(i) "v" & i).ToArray()
         Dim s As New Session({"parcels", "USE:String,AREA:Double" & vbLf & "farm,1" & vbLf & "park,2" & vbLf & "home,3" & vbLf & "farm,4" & vbLf & "shop,5" & vbLf & "home,6" &
-                             String.Concat(Enumerable.Range(10, 40).Select(Function(i) vbLf & "v" & i & "," & i))},
+                             String.Concat(others.Select(Function(v) vbLf & v & ",7"))},
                              "parcels.csv")
         Dim available As String()
         Dim swatches As Color()
@@ -28,8 +30,6 @@ Public Class UniqueValuesTests
                 v.Button2.PerformClick()
                 v.Button4.PerformClick()
             End Sub).Type("Shops").Run()
-        ' More values than the lists show: ">>" moves the rest across after the chosen three.
-        Dim others As String() = Enumerable.Range(10, 40).Select(Function(i) "v" & i).ToArray()
         Assert.Equal({"farm", "home", "park", "shop"}.Concat(others), available)
         Dim chosen As String() = {"farm", "shop", "park", "home"}.Concat(others).ToArray()
         Dim labels As String() = {"farm", "Shops", "park", "home"}.Concat(others).ToArray()
