@@ -58,13 +58,14 @@ Public Class AddValuesfrm
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the available values and sets Open to 0..n-1 plus the extra entry n. Any remembered
-    ''' positions in Used belong to the old list.
+    ''' Rebuilds the available values and sets Open to 0..n-1 plus the extra entry n. Used is emptied,
+    ''' as its positions belong to the old list; every caller then clears or refills the chosen lists.
     ''' </summary>
     Friend Sub getlist()
 
         Try
             Open = New ESRI.ArcGIS.esriSystem.Array
+            Used = New ESRI.ArcGIS.esriSystem.Array
             ListBox3.Items.Clear()
             Dim temp As Array
             temp = ColorTool.GetTableValues()

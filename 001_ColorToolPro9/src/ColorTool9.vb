@@ -134,10 +134,11 @@ Public Class ColorTool9
         ' Assigned before ShowDialog so the form has the application from the start.
         frmCT.ApplicationHook(m_app) = m_app
 
-        frmCT.ShowDialog()
-
         frmColorTool.SetWindowLong(frmCT.Handle.ToInt32(), -8, m_app.hwnd)
 
+        frmCT.ShowDialog()
+        ' A form shown modally is not disposed when it closes.
+        frmCT.Dispose()
 
     End Sub
 

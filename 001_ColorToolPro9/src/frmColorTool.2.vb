@@ -127,7 +127,7 @@ Partial Public Class frmColorTool
             Dim pMxDoc As IMxDocument
             pMxDoc = m_app.Document
             Dim pMap As IMap
-            Dim pFeatLayer As IFeatureLayer
+            Dim pFeatLayer As ILayer
             Dim i, j As Integer
             ListBox1.Items.Clear()
             CheckDuplicateNames(pMxDoc)
@@ -285,6 +285,11 @@ Partial Public Class frmColorTool
                 Else
                     Exit While
                 End If
+            End While
+            ' A frame without layers has no list entry, so the entry is in the next frame with
+            ' layers.
+            While pMxDoc.Maps(i).LayerCount = 0
+                i = i + 1
             End While
             frame = i
             item = n

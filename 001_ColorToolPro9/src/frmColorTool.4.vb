@@ -166,9 +166,9 @@ Partial Public Class frmColorTool
         Dim sVal As String
         Dim lWhole As String
         Try
-            ' The separator is matched as ".". Where the current culture writes a comma, no point
-            ' is found and the value comes back unrounded.
-            sVal = CStr(dVal)
+            ' Written with the invariant culture, so the separator is "." whatever the current
+            ' culture writes, as Val reads it.
+            sVal = dVal.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
             lPointPos = InStr(1, sVal, SEP)
 
@@ -214,14 +214,15 @@ Partial Public Class frmColorTool
                     Next R
                     ' With ".34" + 0.01 the result is "0.35". The leading "0" is then stripped
                     ' below, leaving ".35", so the result is 2.35.
-                    sDecimPart = CStr(Val(Mid(sDecimPart, 1, iPrecision + 1)) + fTemp)
+                    sDecimPart = (Val(Mid(sDecimPart, 1, iPrecision + 1)) + fTemp).ToString(System.Globalization.CultureInfo.InvariantCulture)
 
                     ' Now we rounded, we need to check for a carry like
-                    ' "0.96" to "1.0" so we first get rid of the leading digit
+                    ' "0.96" to "1.0" so we first get rid of the leading digit. The carry moves
+                    ' the whole part away from zero, so -2.96 gives -3.
                     If Mid(sDecimPart, 1, 1) <> "1" Then
                         sDecimPart = Mid(sDecimPart, 2)
                     Else
-                        lWhole = CStr(Val(lWhole) + 1)
+                        lWhole = CStr(Val(lWhole) + Math.Sign(dVal))
                         sDecimPart = ""
                     End If
                 End If
@@ -266,6 +267,8 @@ Partial Public Class frmColorTool
                     count = count + 1
                 Next
             Next
+            ' Fewer layers than the list means a layer was removed.
+            If count < ListBox1.Items.Count Then isgood = False
 skip:
             ' The dialog is hidden while CheckLayers runs. If that check fails, the dialog closes
             ' instead of being rebuilt.
@@ -319,9 +322,10 @@ skip:
             'this section allows the button image to be switched when the number of classes changes.
             If Button3.Tag = "Un-Flip Ramp" Then
                 ' New colors arrive in forward order, so the reversal is applied again. flipRamp
-                ' toggled the tag, so it is set back to keep the reversed state.
+                ' toggled the tag and image, so both are set back to keep the reversed state.
                 flipRamp()
                 Button3.Tag = "Un-Flip Ramp"
+                Button3.ImageIndex = 0
             End If
             showpink()
         Catch ex As Exception
@@ -453,6 +457,8 @@ skip:
             ' Styling is applied first, so the ramp names gathered below already include the new
             ' one before removeOldRamps runs.
             CB(classes, fLayer, HeaderName, ExclusionValue, ExclusionText, pcolor)
+            ' One slot per list entry, counted across all maps as the list is.
+            Dim n As Integer = 0
             For s = 0 To m_doc.Maps.Count - 1
                 m_map = m_doc.Maps(s)
                 For t = 0 To m_map.LayerCount - 1
@@ -464,13 +470,14 @@ skip:
                         If Not (fLayer.Renderer Is Nothing) Then
                             Dim cbProps As IClassBreaksUIProperties
                             cbProps = fLayer.Renderer
-                            arr(t) = cbProps.ColorRamp
+                            arr(n) = cbProps.ColorRamp
                         Else
                             Throw New System.SystemException("The layer has no renderer")
                         End If
                     Catch ex As Exception
-                        arr(t) = "none"
+                        arr(n) = "none"
                     End Try
+                    n = n + 1
                 Next
             Next
             removeOldRamps(arr)

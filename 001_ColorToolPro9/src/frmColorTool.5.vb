@@ -67,7 +67,7 @@ Partial Public Class frmColorTool
             pLineSym = New SimpleLineSymbol
             pLineSym.Color = color1
             ' The text converts implicitly to a number. A non-numeric width throws to the outer
-            ' Catch, which only logs it, and the layer keeps its old renderer.
+            ' Catch, which tells the user, and the layer keeps its old renderer.
             pLineSym.Width = TextBox1.Text
             Dim pDataExclusion As IDataExclusion
             Try
@@ -463,6 +463,7 @@ Partial Public Class frmColorTool
             pLegendItem.LegendGroup(0).Heading = HeadingName
         Catch ex As Exception
             Debug.WriteLine("ERR-CB whole " & ex.Message)
+            MsgBox("Unable to classify layer with selected settings." & vbCrLf & ex.Message, vbOKOnly, "Class Breaks (CB) - Unable to classify")
         End Try
 
     End Sub

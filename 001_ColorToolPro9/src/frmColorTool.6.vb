@@ -320,7 +320,6 @@ Partial Public Class frmColorTool
             End If
             pLineSym = pSimFill.Outline
             RGBcolor = pLineSym.Color
-            TextBox1.Text = pLineSym.Width
             Debug.WriteLine(RGBcolor.RGB)
             ' Known outline colours select preset buttons, and two different values both map to
             ' RadioButton4. Any other colour counts as custom and is shown on Label16.
@@ -342,6 +341,8 @@ Partial Public Class frmColorTool
                     End If
                     Label16.BackColor = Color.FromArgb(RGBcolor.Red, RGBcolor.Green, RGBcolor.Blue)
             End Select
+            ' After the outline button, so the width that RadioButton4's handler writes is replaced.
+            TextBox1.Text = pLineSym.Width
         Catch ex As Exception
             recallLastClassify()
         End Try
@@ -357,7 +358,7 @@ Partial Public Class frmColorTool
     ''' is "3", width, break method, ComboBox6 index, class count, symbology type, field, legend
     ''' tag, then either "false" or an exclusion clause followed by R/G/B.
     ''' </summary>
-    Private Sub recallLastClassify()
+    Private Sub recallLastClassify(Optional ByVal retry As Boolean = True)
         Dim ln As String = ""
         Dim aa As Integer = 0
         Dim SymbologyType As String
@@ -427,10 +428,11 @@ Partial Public Class frmColorTool
             ReadingDB.Close()
         Catch ex As Exception
             Debug.WriteLine("ERR-recalllastclassify_ Previous Classification File Invalid" & vbCrLf & "Creating Default Recall Error")
-            ReadingDB.Close()
-            ' An unreadable or short file is replaced with defaults, and the read is retried.
+            If Not ReadingDB Is Nothing Then ReadingDB.Close()
+            ' An unreadable or short file is replaced with defaults, and the read is retried once;
+            ' a file that can't be written again leaves the dialog as it is.
             makeDefault()
-            recallLastClassify()
+            If retry Then recallLastClassify(False)
             Exit Sub
         End Try
 

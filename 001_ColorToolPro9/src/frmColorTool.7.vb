@@ -266,10 +266,10 @@ Partial Public Class frmColorTool
         Try
             Dim f As CopyFrom
             f = New CopyFrom(Me)
-            f.ShowDialog()
 
             'called to make sure our main arcmap win stays behind window...
             SetWindowLong(f.Handle.ToInt32(), -8, m_app.hWnd)
+            f.ShowDialog()
         Catch ex As Exception
             Debug.WriteLine("ERR-button2 " & ex.Message)
         End Try

@@ -240,15 +240,16 @@ Partial Public Class frmColorTool
 
                         ElseIf strType = "Div" Then 'Diverging colors
                             ' Above seven classes the two lowest and the two highest positions get
-                            ' the light outline. Otherwise only the ends do.
+                            ' the light outline. Otherwise only the ends do. Positions run from 1 to
+                            ' classes.
                             If classes > 7 Then
-                                If strColor = 0 Or strColor = 1 Or strColor = classes - 2 Or strColor = classes - 1 Then
+                                If strColor = 1 Or strColor = 2 Or strColor = classes - 1 Or strColor = classes Then
                                     Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                 Else
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
                                 End If
                             Else
-                                If strColor = 0 Or strColor = classes - 1 Then
+                                If strColor = 1 Or strColor = classes Then
                                     Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                 Else
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
@@ -359,13 +360,14 @@ Partial Public Class frmColorTool
 
     Private Sub StandardDeviation(ByVal classes As Integer, ByVal pLyr As IGeoFeatureLayer, ByVal HeadingName As String)
         Dim pClassify As IClassify
-        Dim pClassBreaksRend As IClassBreaksRenderer
+        Dim pClassBreaksRend As IClassBreaksRenderer = New ClassBreaksRenderer
         pClassBreaksRend.Field = HeadingName
 
         Dim pCBUIProps As IClassBreaksUIProperties = CObj(pClassBreaksRend).classbreaksuiproperties
         pClassify = New StandardDeviation
 
-        Dim pTableHisto As ITableHistogram
+        Dim pTableHisto As ITableHistogram = New TableHistogram
+        pTableHisto.Table = pLyr
         'Set the name of the field to calculate the histogram on
         Dim pHisto As IHistogram = pTableHisto
         pTableHisto.Field = HeadingName

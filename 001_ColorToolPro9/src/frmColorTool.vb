@@ -965,8 +965,7 @@ Partial Public Class frmColorTool
         '
         'HelpProvider1
         '
-        Me.HelpProvider1.HelpNamespace = "C:\Documents and Settings\dorvilia\My Documents\Visual Studio Projects\ColorToolPro" & _
-            "9\ColorToolHelp.chm"
+        Me.HelpProvider1.HelpNamespace = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "ColorToolHelp.chm")
         '
         'LinkLabel3
         '

@@ -92,4 +92,35 @@ Public Class ClassingTests
         Assert.Equal({" 75.01 - 100.00", " 50.01 - 75.00", " 25.01 - 50.00", " 0.00 - 25.00"}, Labels(r))
     End Sub
 
+    <Fact>
+    Public Sub ClassingALayerKeepsTheRampsOfLayersInOtherDataFrames()
+        Dim s As New Session({"north", Zones, "south", Zones}, "north.csv", "--map", "south.csv")
+        s.Dialog(Of frmColorTool)(
+            Sub(f)
+                Choose(f, 1)
+                f.Button1.PerformClick()
+                f.ListBox1.SelectedIndex = 1
+                Choose(f, 1)
+                f.ComboBox3.Text = "Light Blue-Dark Blue (Blues)"
+                f.Button10.PerformClick()
+            End Sub).Run()
+        Dim ramps As String() = {CType(s.Layer("north").Renderer, ClassBreaksRenderer).ColorRamp, CType(s.Layer("south", 1).Renderer, ClassBreaksRenderer).ColorRamp}
+        Assert.Equal({"CTP Custom Ramp-42fSeqY_Yellow-Green (YlGn)", "CTP Custom Ramp-42fSeqY_Light Blue-Dark Blue (Blues)"}, ramps)
+        Dim report As String() = s.Report().Split({vbLf}, StringSplitOptions.None)
+        Assert.Equal(ramps, report.SkipWhile(Function(line) line <> "Style gallery colour ramps:").Skip(1).TakeWhile(Function(line) line <> "Legend:").Select(Function(line) line.Trim()))
+    End Sub
+
+    <Fact>
+    Public Sub LabelsRoundNegativeValuesAwayFromZero()
+        Dim s As New Session({"depths", "POP:Double" & vbLf & "-2.96" & vbLf & "0" & vbLf & "10"}, "depths.csv")
+        s.Dialog(Of frmColorTool)(
+            Sub(f)
+                Choose(f, 1)
+                Pick(f.ComboBox5, "3")
+                Pick(f.ComboBox6, "1")
+                f.Button10.PerformClick()
+            End Sub).Run()
+        Assert.Equal({"-3.0 - 1.4", " 1.5 - 5.7", " 5.8 - 10.0"}, Labels(s.Layer("depths").Renderer))
+    End Sub
+
 End Class

@@ -70,18 +70,45 @@ Public Class RecallTests
     End Sub
 
     <Fact>
-    Public Sub ALayerAddedWhileTheDialogIsOpenIsListedOnApplyWithAWarning()
+    Public Sub ALayerAddedOrRemovedWhileTheDialogIsOpenIsNoticedOnApplyWithAWarning()
         Dim s As New Session({"alpha", Values, "beta", Values}, "alpha.csv")
-        Dim listed As String()
+        Dim added, removed As String()
         s.Dialog(Of frmColorTool)(
             Sub(f)
-                s.App.MxDocument.Maps(0).AddLayer(ArcMap.Program.LoadLayer("beta.csv", ESRI.ArcGIS.Geometry.esriGeometryType.esriGeometryPolygon))
+                Dim map As IMap = s.App.MxDocument.Maps(0)
+                map.AddLayer(ArcMap.Program.LoadLayer("beta.csv", ESRI.ArcGIS.Geometry.esriGeometryType.esriGeometryPolygon))
                 f.Button1.PerformClick()
-                listed = f.ListBox1.Items.Cast(Of String).ToArray()
+                added = f.ListBox1.Items.Cast(Of String).ToArray()
+                map.DeleteLayer(map.Layer(1))
+                f.Button1.PerformClick()
+                removed = f.ListBox1.Items.Cast(Of String).ToArray()
                 f.Button4.PerformClick()
-            End Sub).Answer(DialogResult.OK).Run()
-        Assert.Equal({"alpha", "beta"}, listed)
-        Assert.Contains("The Table of Contents has changed", s.Messages.Single())
+            End Sub).Answer(DialogResult.OK).Answer(DialogResult.OK).Run()
+        Assert.Equal({"alpha", "beta"}, added)
+        Assert.Equal({"alpha"}, removed)
+        Assert.Equal(2, s.Messages.Where(Function(m) m.Contains("The Table of Contents has changed")).Count())
+    End Sub
+
+    <Fact>
+    Public Sub ASettingsFileThatCanNeitherBeReadNorWrittenLeavesTheDialogWorking()
+        Dim s As New Session({"alpha", Values, "beta", Values}, "alpha.csv", "beta.csv")
+        Directory.CreateDirectory(Prev)
+        Dim again As String
+        s.Dialog(Of frmColorTool)(
+            Sub(f)
+                Pick(f.ComboBox2, "Natural Breaks (Jenks)")
+                f.RadioButton5.Checked = True
+                Pick(f.ComboBox3, "Light Green-Dark Green (Greens)")
+                Pick(f.ComboBox5, "6")
+                f.Button1.PerformClick()
+                f.ListBox1.SelectedIndex = 1
+                Pick(f.ComboBox2, "Quantiles")
+                Pick(f.ComboBox5, "4")
+                f.ListBox1.SelectedIndex = 0
+                again = f.ComboBox2.Text & "|" & f.ComboBox5.Text
+                f.Button4.PerformClick()
+            End Sub).Run()
+        Assert.Equal("Natural Breaks (Jenks)|6", again)
     End Sub
 
 End Class

@@ -105,6 +105,8 @@ Public Class Session
                 End If
                 timer.Stop()
                 handled.Add(form)
+                ' Hidden and shown again before a tick saw it hidden, it still counts as a new dialog.
+                AddHandler form.VisibleChanged, Sub() If Not form.Visible Then handled.Remove(form)
                 lastProgress = DateTime.Now
                 Dim stepAction As Action(Of Form) = steps.Dequeue().Value
                 Watch()

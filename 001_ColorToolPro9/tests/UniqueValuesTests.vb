@@ -43,4 +43,43 @@ Public Class UniqueValuesTests
                      values.Take(3).Select(Function(v) CType(r.Symbol(v), IFillSymbol).Color.RGB))
     End Sub
 
+    <Fact>
+    Public Sub ARemovedValueGoesBackInPlaceAfterCancelAndAfterAnotherField()
+        Dim s As New Session({"parcels", "USE:String,AREA:Double" & vbLf & "farm,1" & vbLf & "park,2" & vbLf & "home,3" & vbLf & "shop,4"}, "parcels.csv")
+        File.WriteAllLines("C:\ctp_data\unique.ctp", {"shop", "shop"})
+        Dim afterCancel, afterField As String()
+        s.Dialog(Of frmColorTool)(
+            Sub(f)
+                f.ComboBox1.Text = "USE"
+                f.ComboBox2.SelectedIndex = 3
+                f.Button6.PerformClick()
+                f.Button4.PerformClick()
+            End Sub).Dialog(Of AddValuesfrm)(
+            Sub(v)
+                ' "shop" comes from the file; it goes back, "farm" is chosen, and Cancel recalls the file.
+                v.ListBox2.SelectedIndex = 0
+                v.Button3.PerformClick()
+                v.ListBox3.SetSelected(0, True)
+                v.Button1.PerformClick()
+                v.Button8.PerformClick()
+            End Sub).Dialog(Of AddValuesfrm)(
+            Sub(v)
+                v.ListBox2.SelectedIndex = 0
+                v.Button3.PerformClick()
+                afterCancel = v.ListBox3.Items.Cast(Of String).ToArray()
+                v.ListBox3.SetSelected(0, True)
+                v.ListBox3.SetSelected(2, True)
+                v.Button1.PerformClick()
+                Pick(v.ComboBox1, "AREA")
+                v.ListBox3.SetSelected(2, True)
+                v.Button1.PerformClick()
+                v.ListBox2.SelectedIndex = 0
+                v.Button3.PerformClick()
+                afterField = v.ListBox3.Items.Cast(Of String).ToArray()
+                v.Button8.PerformClick()
+            End Sub).Run()
+        Assert.Equal({"farm", "home", "park", "shop"}, afterCancel)
+        Assert.Equal({"1", "2", "3", "4"}, afterField)
+    End Sub
+
 End Class

@@ -60,6 +60,7 @@ namespace ESRI.ArcGIS.Carto
         int LayerCount { get; }
         ILayer Layer(int index);
         void AddLayer(ILayer layer);
+        void DeleteLayer(ILayer layer);
     }
 
     public class Map : IMap
@@ -70,6 +71,7 @@ namespace ESRI.ArcGIS.Carto
         public int LayerCount { get { return layers.Count; } }
         public ILayer Layer(int index) { return layers[index]; }
         public void AddLayer(ILayer layer) { layers.Add(layer); }
+        public void DeleteLayer(ILayer layer) { layers.Remove(layer); }
     }
 
     public interface IMaps
