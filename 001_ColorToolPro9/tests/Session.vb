@@ -89,7 +89,6 @@ Public Class Session
         timers.Add(timer)
         AddHandler timer.Tick,
             Sub()
-                handled.RemoveWhere(Function(f) Not f.Visible)
                 If steps.Count = 0 OrElse failure IsNot Nothing Then
                     If failure IsNot Nothing OrElse (DateTime.Now - lastProgress).TotalSeconds > 20 Then CloseTop()
                     Return
@@ -105,7 +104,7 @@ Public Class Session
                 End If
                 timer.Stop()
                 handled.Add(form)
-                ' Hidden and shown again before a tick saw it hidden, it still counts as a new dialog.
+                ' Once hidden it counts as a new dialog when it is shown again.
                 AddHandler form.VisibleChanged, Sub() If Not form.Visible Then handled.Remove(form)
                 lastProgress = DateTime.Now
                 Dim stepAction As Action(Of Form) = steps.Dequeue().Value
