@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 and 5: classing a layer through the dialog, and flipping its legend.</summary>
+''' <summary>Classing a layer through the dialog, and flipping its legend.</summary>
 Public Class ClassingTests
 
     ''' <summary>Ten values over 0 … 100 in four clusters.</summary>

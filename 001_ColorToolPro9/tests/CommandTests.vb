@@ -1,4 +1,4 @@
-''' <summary>Job 1: the command as the host creates it.</summary>
+''' <summary>The command as the host creates it.</summary>
 Public Class CommandTests
 
     <Fact>

@@ -1,4 +1,4 @@
-''' <summary>Job 9: Copy Settings From... classes the current layer like an already classed one.</summary>
+''' <summary>Copy Settings From... classes the current layer like an already classed one.</summary>
 Public Class CopyFromTests
 
     <Fact>

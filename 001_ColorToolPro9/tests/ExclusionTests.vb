@@ -1,4 +1,4 @@
-''' <summary>Job 6: an exclusion built in the dialog leaves its rows out of the classes.</summary>
+''' <summary>An exclusion built in the dialog leaves its rows out of the classes.</summary>
 Public Class ExclusionTests
 
     Private Const Parcels As String = "NAME:String,VAL:Double" & vbLf & "a,-50" & vbLf & "b,0" & vbLf & "c,20" & vbLf &

@@ -1,4 +1,4 @@
-''' <summary>Job 2: opening the dialog on the host's document.</summary>
+''' <summary>Opening the dialog on the host's document.</summary>
 Public Class OpenDialogTests
 
     <Fact>

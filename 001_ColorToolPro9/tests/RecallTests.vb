@@ -1,4 +1,4 @@
-''' <summary>Jobs 8, 10 and 11: recalling settings, Cancel, and a table of contents that changed.</summary>
+''' <summary>Recalling settings, Cancel, and a table of contents that changed.</summary>
 Public Class RecallTests
 
     Private Const Values As String = "VAL:Double" & vbLf & "0" & vbLf & "5" & vbLf & "10" & vbLf & "20" & vbLf & "30" & vbLf &

@@ -1,4 +1,4 @@
-''' <summary>Job 4: colour schemes and their swatches.</summary>
+''' <summary>Colour schemes and their swatches.</summary>
 Public Class SwatchTests
 
     Private Shared Function Colours(ByVal f As frmColorTool, ByVal count As Integer) As Integer()()

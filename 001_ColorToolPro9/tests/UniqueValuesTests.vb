@@ -1,4 +1,4 @@
-''' <summary>Job 7: unique values through the values dialog.</summary>
+''' <summary>Unique values through the values dialog.</summary>
 Public Class UniqueValuesTests
 
     <Fact>

@@ -502,7 +502,7 @@ namespace ESRI.ArcGIS.Carto
         }
     }
 
-    /// <summary>Reached by no job; declared so that the plug-in compiles.</summary>
+    /// <summary>No run of the plug-in reaches it; declared so that the plug-in compiles.</summary>
     public class DefinedIntervalClass
     {
     }
@@ -526,7 +526,7 @@ namespace ESRI.ArcGIS.Carto
         double StandardDeviation { get; }
     }
 
-    /// <summary>Reached by no job; declared so that the plug-in compiles.</summary>
+    /// <summary>No run of the plug-in reaches it; declared so that the plug-in compiles.</summary>
     public class StandardDeviation
     {
     }
