@@ -118,24 +118,20 @@ Partial Public Class frmColorTool
         Dim pMap As IMap = pMxDoc.Maps.Item(myframe)
         Dim pLayer As IGeoFeatureLayer = pMap.Layer(mylayer)
 
-        Dim pRamp As String
-        Dim DealWith As String
-        Dim pColRamp As IRgbColor
+        Dim rampName As String
+        Dim namePart As String
         Dim pSimFill As ISimpleFillSymbol
-        Dim pSimFill2 As ISimpleFillSymbol
         Dim pUVR As IUniqueValueRenderer
-        Dim numVals As Integer
         Dim pVal As ESRI.ArcGIS.esriSystem.Array
-        Dim mynumClasses As Integer
-        Dim mySpecialForm As String
-        Dim myRampType As String
-        Dim myCanEditRamp As String
+        Dim classCount As Integer
+        Dim rampSettings As String
+        Dim rampType As String
+        Dim flipFlag As String
         Dim myclassBreaks As IClassBreaksRenderer
-        Dim myModify As String
-        Dim RGBcolor As IRgbColor
+        Dim digits As String
+        Dim outlineColor As IRgbColor
         Dim pLineSym As ILineSymbol
-        Dim IOSclass As String
-        Dim pActiveView As IActiveView
+        Dim greysFlag As String
         Dim pLegendGroup As ILegendInfo
         Dim myUIClassBreaks As IClassBreaksUIProperties
         Try
@@ -160,9 +156,9 @@ Partial Public Class frmColorTool
                         ComboBox2.SelectedIndex = 0
                         ComboBox2.BackColor = Color.Pink
                 End Select
-                pRamp = myUIClassBreaks.ColorRamp
+                rampName = myUIClassBreaks.ColorRamp
                 pSimFill = myclassBreaks.Symbol(0)
-                mynumClasses = myclassBreaks.BreakCount
+                classCount = myclassBreaks.BreakCount
 
                 Try
                     ' The cast or the symbol read throws when there is no exclusion or the
@@ -204,7 +200,7 @@ Partial Public Class frmColorTool
             Catch ex As Exception
                 Try
                     pUVR = pLayer.Renderer
-                    pRamp = pUVR.ColorScheme
+                    rampName = pUVR.ColorScheme
                     pSimFill = pUVR.Symbol(pUVR.Value(0))
                     ' displayUVRform is False only while index 3 is being selected
                     ' programmatically.
@@ -237,57 +233,57 @@ Partial Public Class frmColorTool
             Try
                 ' A ramp name without "-" makes the length -1. Mid then throws, and the catch
                 ' below applies the defaults.
-                DealWith = Mid(pRamp, 1, InStr(1, pRamp, "-") - 1)
-                mySpecialForm = Mid(pRamp, InStr(1, pRamp, "-") + 1)
-                If StrComp(DealWith, "CTP Custom Ramp") = 0 Then
+                namePart = Mid(rampName, 1, InStr(1, rampName, "-") - 1)
+                rampSettings = Mid(rampName, InStr(1, rampName, "-") + 1)
+                If StrComp(namePart, "CTP Custom Ramp") = 0 Then
                     ' Custom ramp names encode their settings by character position after "CTP
                     ' Custom Ramp-". A leading "1" is read as 10 classes, and every later field
-                    ' shifts right by one. For example, "52tSeqN-Blues" gives 5 classes, modify
-                    ' "2", "t", type "Seq", IOSclass "N" and the name "Blues".
-                    If StrComp(Mid(mySpecialForm, 1, 1), "1") = 0 Then
-                        myModify = Mid(mySpecialForm, 3, 1)
-                        myCanEditRamp = Mid(mySpecialForm, 4, 1)
-                        myRampType = Mid(mySpecialForm, 5, 3)
-                        IOSclass = Mid(mySpecialForm, 8, 1)
-                        DealWith = Mid(mySpecialForm, 10)
-                        mynumClasses = 10
+                    ' shifts right by one. For example, "52tSeqN-Blues" gives 5 classes, digits
+                    ' "2", flip flag "t", type "Seq", greys flag "N" and the name "Blues".
+                    If StrComp(Mid(rampSettings, 1, 1), "1") = 0 Then
+                        digits = Mid(rampSettings, 3, 1)
+                        flipFlag = Mid(rampSettings, 4, 1)
+                        rampType = Mid(rampSettings, 5, 3)
+                        greysFlag = Mid(rampSettings, 8, 1)
+                        namePart = Mid(rampSettings, 10)
+                        classCount = 10
 
                     Else
-                        myModify = Mid(mySpecialForm, 2, 1)
-                        myCanEditRamp = Mid(mySpecialForm, 3, 1)
-                        myRampType = Mid(mySpecialForm, 4, 3)
-                        IOSclass = Mid(mySpecialForm, 7, 1)
-                        DealWith = Mid(mySpecialForm, 9)
-                        mynumClasses = CInt(Mid(mySpecialForm, 1, 1))
+                        digits = Mid(rampSettings, 2, 1)
+                        flipFlag = Mid(rampSettings, 3, 1)
+                        rampType = Mid(rampSettings, 4, 3)
+                        greysFlag = Mid(rampSettings, 7, 1)
+                        namePart = Mid(rampSettings, 9)
+                        classCount = CInt(Mid(rampSettings, 1, 1))
                     End If
                     ' Ramp names use the 3-letter "Qua", while the settings file uses "Qual".
-                    If StrComp(myRampType, "Seq") = 0 Then
+                    If StrComp(rampType, "Seq") = 0 Then
                         RadioButton5.Checked = True
-                    ElseIf StrComp(myRampType, "Qua") = 0 Then
+                    ElseIf StrComp(rampType, "Qua") = 0 Then
                         RadioButton6.Checked = True
                     Else ' is "Div" 
                         RadioButton7.Checked = True
                     End If
-                    ComboBox3.Text = DealWith
-                    If StrComp(ComboBox3.Text, DealWith) <> 0 Then
+                    ComboBox3.Text = namePart
+                    If StrComp(ComboBox3.Text, namePart) <> 0 Then
                         ComboBox3.SelectedIndex = 0
                         ComboBox3.BackColor = Color.Pink
                     Else
                         ComboBox3.BackColor = Color.White
                     End If
-                    ComboBox6.Text = myModify
+                    ComboBox6.Text = digits
                     ComboBox6.BackColor = Color.White
-                    Dim radioTrue As Object = False
+                    Dim rampFlipped As Boolean = False
                     ' flipRamp is called only when Button3's tag disagrees with the direction
                     ' encoded in the ramp name.
-                    If StrComp(myCanEditRamp, "t") = 0 Then
-                        radioTrue = True
+                    If StrComp(flipFlag, "t") = 0 Then
+                        rampFlipped = True
                     End If
-                    If radioTrue Then
+                    If rampFlipped Then
                         If Button3.Tag = "Flip Ramp" Then
                             flipRamp()
                         End If
-                    ElseIf Not radioTrue Then
+                    ElseIf Not rampFlipped Then
                         If Button3.Tag = "Un-Flip Ramp" Then
                             flipRamp()
                         End If
@@ -309,21 +305,21 @@ Partial Public Class frmColorTool
 
             End Try
 
-            ComboBox5.Text = CStr(mynumClasses)
+            ComboBox5.Text = CStr(classCount)
             ' When the class count is not accepted by the combo, it falls back to 5 and is marked
             ' pink.
-            If StrComp(ComboBox5.Text, CStr(mynumClasses)) <> 0 Then
+            If StrComp(ComboBox5.Text, CStr(classCount)) <> 0 Then
                 ComboBox5.Text = "5"
                 ComboBox5.BackColor = Color.Pink
             Else
                 ComboBox5.BackColor = Color.White
             End If
             pLineSym = pSimFill.Outline
-            RGBcolor = pLineSym.Color
-            Debug.WriteLine(RGBcolor.RGB)
+            outlineColor = pLineSym.Color
+            Debug.WriteLine(outlineColor.RGB)
             ' Known outline colours select preset buttons, and two different values both map to
             ' RadioButton4. Any other colour counts as custom and is shown on Label16.
-            Select Case RGBcolor.RGB
+            Select Case outlineColor.RGB
                 Case 0
                     RadioButton1.Checked = True
                 Case 13882323
@@ -334,12 +330,12 @@ Partial Public Class frmColorTool
                     RadioButton4.Checked = True
                 Case Else
 
-                    If StrComp(IOSclass, "Y") = 0 Then
+                    If StrComp(greysFlag, "Y") = 0 Then
                         RadioButton8.Checked = True
                     Else
                         RadioButton3.Checked = True
                     End If
-                    Label16.BackColor = Color.FromArgb(RGBcolor.Red, RGBcolor.Green, RGBcolor.Blue)
+                    Label16.BackColor = Color.FromArgb(outlineColor.Red, outlineColor.Green, outlineColor.Blue)
             End Select
             ' After the outline button, so the width that RadioButton4's handler writes is replaced.
             TextBox1.Text = pLineSym.Width
@@ -359,62 +355,60 @@ Partial Public Class frmColorTool
     ''' tag, then either "false" or an exclusion clause followed by R/G/B.
     ''' </summary>
     Private Sub recallLastClassify(Optional ByVal retry As Boolean = True)
-        Dim ln As String = ""
-        Dim aa As Integer = 0
+        Dim rampName As String = ""
         Dim SymbologyType As String
-        Dim DefaultPerRamp As String = "hi"
+        Dim outlineOption As String = "hi"
         Dim readfile As String
-        Dim additional As String = ","
-        Dim grN As Integer
-        Dim grC As Integer
-        Dim grU As Integer
+        Dim red As Integer
+        Dim blue As Integer
+        Dim green As Integer
         Dim DidIReverse As Boolean = False
         Dim Direction As String = ""
-        Dim breaks As String
-        Dim readName As String
-        Dim lat As Integer
-        Dim lgn As Integer
-        Dim ReadingDB As StreamReader
+        Dim methodName As String
+        Dim fieldName As String
+        Dim digitsIndex As Integer
+        Dim classCount As Integer
+        Dim reader As StreamReader
         Try
             Try
-                ReadingDB = New System.IO.StreamReader("C:\ctp_data\prev.ctp")
+                reader = New System.IO.StreamReader("C:\ctp_data\prev.ctp")
             Catch ex As Exception
                 ' A missing file is first created with defaults and then opened again.
                 makeDefault()
-                ReadingDB = New System.IO.StreamReader("C:\ctp_data\prev.ctp")
+                reader = New System.IO.StreamReader("C:\ctp_data\prev.ctp")
             End Try
-            ln = ReadingDB.ReadLine()
-            Direction = ReadingDB.ReadLine()
+            rampName = reader.ReadLine()
+            Direction = reader.ReadLine()
             ' Only the exact text "Flipped" counts as reversed. Any other line means not reversed.
             If StrComp(Direction, "Flipped") = 0 Then DidIReverse = True
-            DefaultPerRamp = ReadingDB.ReadLine()
-            If StrComp(DefaultPerRamp, "1") = 0 Then
+            outlineOption = reader.ReadLine()
+            If StrComp(outlineOption, "1") = 0 Then
                 RadioButton1.Checked = True
-            ElseIf StrComp(DefaultPerRamp, "2") = 0 Then
+            ElseIf StrComp(outlineOption, "2") = 0 Then
                 RadioButton2.Checked = True
-            ElseIf StrComp(DefaultPerRamp, "4") = 0 Then
+            ElseIf StrComp(outlineOption, "4") = 0 Then
                 RadioButton4.Checked = True
-            ElseIf StrComp(DefaultPerRamp, "8") = 0 Then
+            ElseIf StrComp(outlineOption, "8") = 0 Then
                 RadioButton8.Checked = True
-            ElseIf StrComp(DefaultPerRamp, "3") = 0 Then
+            ElseIf StrComp(outlineOption, "3") = 0 Then
                 RadioButton3.Checked = True
-                grN = CInt(ReadingDB.ReadLine())
-                grU = CInt(ReadingDB.ReadLine())
-                grC = CInt(ReadingDB.ReadLine())
-                Label16.BackColor = Color.FromArgb(grN, grU, grC)
+                red = CInt(reader.ReadLine())
+                green = CInt(reader.ReadLine())
+                blue = CInt(reader.ReadLine())
+                Label16.BackColor = Color.FromArgb(red, green, blue)
 
             End If
-            readfile = ReadingDB.ReadLine()
+            readfile = reader.ReadLine()
             ' The width is read after the outline radio button is set. This way the stored value
             ' overrides the width that RadioButton4's handler writes.
             TextBox1.Text = readfile
-            breaks = ReadingDB.ReadLine()
-            lat = CInt(ReadingDB.ReadLine())
-            lgn = CInt(ReadingDB.ReadLine())
-            SymbologyType = ReadingDB.ReadLine()
-            readName = ReadingDB.ReadLine()
-            Button5.Tag = ReadingDB.ReadLine()
-            readfile = ReadingDB.ReadLine()
+            methodName = reader.ReadLine()
+            digitsIndex = CInt(reader.ReadLine())
+            classCount = CInt(reader.ReadLine())
+            SymbologyType = reader.ReadLine()
+            fieldName = reader.ReadLine()
+            Button5.Tag = reader.ReadLine()
+            readfile = reader.ReadLine()
             ' A file cut short ends before this line. The reads above then gave Nothing, which CInt
             ' takes as 0 without failing.
             If readfile Is Nothing Then Throw New EndOfStreamException("C:\ctp_data\prev.ctp")
@@ -423,12 +417,12 @@ Partial Public Class frmColorTool
             If StrComp(readfile, "false") <> 0 Then
                 CheckBox1.Checked = True
                 TextBox2.Text = readfile
-                Button7.BackColor = Color.FromArgb(CInt(ReadingDB.ReadLine()), CInt(ReadingDB.ReadLine()), CInt(ReadingDB.ReadLine()))
+                Button7.BackColor = Color.FromArgb(CInt(reader.ReadLine()), CInt(reader.ReadLine()), CInt(reader.ReadLine()))
             End If
-            ReadingDB.Close()
+            reader.Close()
         Catch ex As Exception
             Debug.WriteLine("ERR-recalllastclassify_ Previous Classification File Invalid" & vbCrLf & "Creating Default Recall Error")
-            If Not ReadingDB Is Nothing Then ReadingDB.Close()
+            If Not reader Is Nothing Then reader.Close()
             ' An unreadable or short file is replaced with defaults, and the read is retried once;
             ' a file that can't be written again leaves the dialog as it is.
             makeDefault()
@@ -446,18 +440,18 @@ Partial Public Class frmColorTool
             ' An unrecognised symbology type selects none of the three type buttons.
             addcolors("all")
         End If
-        ComboBox3.Text = ln
-        If StrComp(ComboBox3.Text, ln) <> 0 Then
+        ComboBox3.Text = rampName
+        If StrComp(ComboBox3.Text, rampName) <> 0 Then
             ComboBox3.SelectedIndex = 0
             ComboBox3.BackColor = Color.Pink
         End If
 
         ' Class count n maps to index n - 3, so 5 maps to index 2. This line is outside the Try,
         ' so an out-of-range index reaches the caller.
-        ComboBox5.SelectedIndex = lgn - 3
+        ComboBox5.SelectedIndex = classCount - 3
         displayUVRform = False
-        ComboBox2.Text = breaks
-        If StrComp(ComboBox2.Text, breaks) <> 0 Then
+        ComboBox2.Text = methodName
+        If StrComp(ComboBox2.Text, methodName) <> 0 Then
             ComboBox2.SelectedIndex = 0
             ComboBox2.BackColor = Color.Pink
         End If
@@ -466,8 +460,8 @@ Partial Public Class frmColorTool
         ' are disabled.
         If ComboBox1.Items.Count > 0 Then
 
-            ComboBox1.Text = readName
-            If StrComp(ComboBox1.Text, readName) <> 0 Then
+            ComboBox1.Text = fieldName
+            If StrComp(ComboBox1.Text, fieldName) <> 0 Then
                 ComboBox1.SelectedIndex = 0
                 ComboBox1.BackColor = Color.Pink
             Else
@@ -477,9 +471,9 @@ Partial Public Class frmColorTool
             Button1.Enabled = False
             Button10.Enabled = False
         End If
-        ComboBox6.SelectedIndex = lat
+        ComboBox6.SelectedIndex = digitsIndex
         ' An index the combo rejects falls back to 0 and is marked pink.
-        If ComboBox6.SelectedIndex <> lat Then
+        If ComboBox6.SelectedIndex <> digitsIndex Then
             ComboBox6.SelectedIndex = 0
             ComboBox6.BackColor = Color.Pink
         End If
@@ -515,14 +509,6 @@ Partial Public Class frmColorTool
     ''' lines.
     ''' </summary>
     Private Sub makeDefault()
-        Dim ln As String = ""
-        Dim aa As Integer = 0
-        Dim DefaultPerRamp As String = "hi"
-        Dim readfile As String
-        Dim additional As String = ","
-        Dim grN As Integer
-        Dim grC As Integer
-        Dim grU As Integer
 
         Try
             Dim fsObj As Object
@@ -535,99 +521,99 @@ Partial Public Class frmColorTool
                 fsObj.CreateFolder(Flder)
             End If
             fsObj = Nothing
-            Dim ReadingDB As New StreamWriter("C:\ctp_data\prev.ctp")
+            Dim writer As New StreamWriter("C:\ctp_data\prev.ctp")
 
-            ReadingDB.WriteLine("Accent")
-            ReadingDB.WriteLine("Not")
-            ReadingDB.WriteLine("1")
-            ReadingDB.WriteLine("0.4")
-            ReadingDB.WriteLine("Quantiles")
+            writer.WriteLine("Accent")
+            writer.WriteLine("Not")
+            writer.WriteLine("1")
+            writer.WriteLine("0.4")
+            writer.WriteLine("Quantiles")
             ' This is the ComboBox6 index. The next line is the class count, which maps to combo
             ' index 2.
-            ReadingDB.WriteLine("2")
-            ReadingDB.WriteLine("5")
-            ReadingDB.WriteLine("Seq")
+            writer.WriteLine("2")
+            writer.WriteLine("5")
+            writer.WriteLine("Seq")
             ' A single space serves as the field name, so the field combo falls back to its first
             ' entry.
-            ReadingDB.WriteLine(" ")
-            ReadingDB.WriteLine("Flip Legend")
-            ReadingDB.WriteLine("false")
+            writer.WriteLine(" ")
+            writer.WriteLine("Flip Legend")
+            writer.WriteLine("false")
 
-            ReadingDB.Close()
+            writer.Close()
         Catch ex As Exception
             Debug.WriteLine("ERR-makedefault " + ex.Message)
         End Try
     End Sub
     Private Sub saveCurrent()
         Dim errmsg As String = ""
-        Dim grN As Integer
-        Dim grC As Integer
-        Dim grU As Integer
+        Dim red As Integer
+        Dim blue As Integer
+        Dim green As Integer
         Try
 
-            Dim ReadingDB As New StreamWriter("C:\ctp_data\prev.ctp")
-            ReadingDB.WriteLine(ComboBox3.Text)
+            Dim writer As New StreamWriter("C:\ctp_data\prev.ctp")
+            writer.WriteLine(ComboBox3.Text)
             ' Button3.Tag must be one of the two values. Otherwise no direction line is written
             ' and every later line shifts when the file is read back.
             If Button3.Tag = "Un-Flip Ramp" Then
-                ReadingDB.WriteLine("Flipped")
+                writer.WriteLine("Flipped")
             ElseIf Button3.Tag = "Flip Ramp" Then
-                ReadingDB.WriteLine("Not")
+                writer.WriteLine("Not")
             End If
 
-            Dim DefaultPerRamp As String = "hi"
+            Dim outlineOption As String = "hi"
             If RadioButton1.Checked Then
-                DefaultPerRamp = "1"
+                outlineOption = "1"
             ElseIf RadioButton2.Checked Then
-                DefaultPerRamp = "2"
+                outlineOption = "2"
             ElseIf RadioButton4.Checked Then
-                DefaultPerRamp = "4"
+                outlineOption = "4"
             ElseIf RadioButton8.Checked Then
-                DefaultPerRamp = "8"
+                outlineOption = "8"
             ElseIf RadioButton3.Checked Then
-                DefaultPerRamp = "3"
-                grN = Label16.BackColor.R
-                grU = Label16.BackColor.G
-                grC = Label16.BackColor.B
+                outlineOption = "3"
+                red = Label16.BackColor.R
+                green = Label16.BackColor.G
+                blue = Label16.BackColor.B
             End If
-            ReadingDB.WriteLine(DefaultPerRamp)
-            If StrComp(DefaultPerRamp, "3") = 0 Then
-                ReadingDB.WriteLine(CStr(grN))
-                ReadingDB.WriteLine(CStr(grU))
-                ReadingDB.WriteLine(CStr(grC))
+            writer.WriteLine(outlineOption)
+            If StrComp(outlineOption, "3") = 0 Then
+                writer.WriteLine(CStr(red))
+                writer.WriteLine(CStr(green))
+                writer.WriteLine(CStr(blue))
             End If
-            ReadingDB.WriteLine(TextBox1.Text)
-            ReadingDB.WriteLine(ComboBox2.Text)
+            writer.WriteLine(TextBox1.Text)
+            writer.WriteLine(ComboBox2.Text)
             ' This text is read back with CInt and used as an index, so ComboBox6's items must be
             ' their own indices.
-            ReadingDB.WriteLine(ComboBox6.Text)
-            ReadingDB.WriteLine(ComboBox5.Text)
+            writer.WriteLine(ComboBox6.Text)
+            writer.WriteLine(ComboBox5.Text)
             If RadioButton5.Checked Then
-                ReadingDB.WriteLine("Seq")
+                writer.WriteLine("Seq")
             ElseIf RadioButton6.Checked Then
-                ReadingDB.WriteLine("Qual")
+                writer.WriteLine("Qual")
             Else
-                ReadingDB.WriteLine("Div")
+                writer.WriteLine("Div")
             End If
 
-            ReadingDB.WriteLine(ComboBox1.Text)
-            ReadingDB.WriteLine(Button5.Tag)
+            writer.WriteLine(ComboBox1.Text)
+            writer.WriteLine(Button5.Tag)
             If CheckBox1.Checked Then
-                ReadingDB.WriteLine(TextBox2.Text)
-                ReadingDB.WriteLine(CStr(Button7.BackColor.R))
-                ReadingDB.WriteLine(CStr(Button7.BackColor.G))
-                ReadingDB.WriteLine(CStr(Button7.BackColor.B))
+                writer.WriteLine(TextBox2.Text)
+                writer.WriteLine(CStr(Button7.BackColor.R))
+                writer.WriteLine(CStr(Button7.BackColor.G))
+                writer.WriteLine(CStr(Button7.BackColor.B))
             Else
                 ' The three "none" lines keep the file length the same as with exclusion on, and
                 ' the reader skips them.
-                ReadingDB.WriteLine("false")
-                ReadingDB.WriteLine("none")
-                ReadingDB.WriteLine("none")
-                ReadingDB.WriteLine("none")
+                writer.WriteLine("false")
+                writer.WriteLine("none")
+                writer.WriteLine("none")
+                writer.WriteLine("none")
 
 
             End If
-            ReadingDB.Close()
+            writer.Close()
         Catch ex As Exception
             errmsg = ex.Message
             Debug.WriteLine("ERR_saveCurrent" & errmsg)
