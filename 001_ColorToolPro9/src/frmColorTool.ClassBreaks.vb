@@ -60,12 +60,12 @@ Partial Public Class frmColorTool
             ' BreakCount must be set before any Break, Label or Symbol index is written.
             pClassBreaksRenderer.BreakCount = classes
 
-            Dim color1 As IColor
-            color1 = New RgbColor
-            color1.RGB = RGB(Label16.BackColor.R, Label16.BackColor.G, Label16.BackColor.B)
+            Dim outlineColor As IColor
+            outlineColor = New RgbColor
+            outlineColor.RGB = RGB(Label16.BackColor.R, Label16.BackColor.G, Label16.BackColor.B)
             Dim pLineSym As ILineSymbol
             pLineSym = New SimpleLineSymbol
-            pLineSym.Color = color1
+            pLineSym.Color = outlineColor
             ' The text converts implicitly to a number. A non-numeric width throws to the outer
             ' Catch, which tells the user, and the layer keeps its old renderer.
             pLineSym.Width = TextBox1.Text
@@ -154,7 +154,6 @@ Partial Public Class frmColorTool
             pLegendItem = pClassBreaksRenderer
             pLegendItem.SymbolsAreGraduated = True
             With pClassBreaksRenderer
-                Dim strn As String = ""
                 ' Decimal places shown in labels. Non-numeric text also ends the run through the
                 ' outer Catch.
                 Dim dig As Integer = Convert.ToInt32(ComboBox6.Text)
@@ -164,11 +163,9 @@ Partial Public Class frmColorTool
                 ' 30 over a minimum of 0.
                 For i = 0 To classes - 1
                     .Break(i) = pClassify.ClassBreaks(i + 1)
-                    strn = strn & Str(.Break(i))
                 Next
                 .Field = ComboBox1.Text
 
-                Dim label As String = ""
                 Dim bstring, topstring As String
                 Dim tempbottom, temptop As Double
                 Dim i2 As Integer
@@ -177,15 +174,15 @@ Partial Public Class frmColorTool
                 ' Str() puts a leading space before positive numbers and drops the zero before the
                 ' point, so 0.5 becomes " .5". Inserting "0" at index 1 gives " 0.5".
                 If InStr(Str(tempbottom), " .") > 0 Then
-                    bstring = addzeros(Str(tempbottom).Insert(1, "0"), dig) & label
+                    bstring = addzeros(Str(tempbottom).Insert(1, "0"), dig)
                 Else
-                    bstring = addzeros(Str(tempbottom), dig) & label
+                    bstring = addzeros(Str(tempbottom), dig)
                 End If
 
                 If InStr(Str(temptop), " .") > 0 Then
-                    topstring = addzeros(Str(temptop).Insert(1, "0"), dig) & label
+                    topstring = addzeros(Str(temptop).Insert(1, "0"), dig)
                 Else
-                    topstring = addzeros(Str(temptop), dig) & label
+                    topstring = addzeros(Str(temptop), dig)
                 End If
                 .Label(0) = bstring & " -" & topstring
                 pClassBreaksUIProps.LowBreak(0) = pClassify.ClassBreaks(0)
@@ -204,15 +201,15 @@ Partial Public Class frmColorTool
                     tempbottom = tempbottom + counter
                     If InStr(Str(tempbottom), " .") > 0 Then
 
-                        bstring = addzeros(Str(tempbottom).Insert(1, "0"), dig) & label
+                        bstring = addzeros(Str(tempbottom).Insert(1, "0"), dig)
                     Else
-                        bstring = addzeros(Str(tempbottom), dig) & label
+                        bstring = addzeros(Str(tempbottom), dig)
                     End If
                     If InStr(Str(temptop), " .") > 0 Then
 
-                        topstring = addzeros(Str(temptop).Insert(1, "0"), dig) & label
+                        topstring = addzeros(Str(temptop).Insert(1, "0"), dig)
                     Else
-                        topstring = addzeros(Str(temptop), dig) & label
+                        topstring = addzeros(Str(temptop), dig)
                     End If
                     .Label(i + 1) = bstring & " -" & topstring
                     ' Each class's low break is the previous class's upper break.
@@ -274,7 +271,7 @@ Partial Public Class frmColorTool
 
             Dim pMultiPartRamp As IMultiPartColorRamp
             pMultiPartRamp = New MultiPartColorRamp
-            Dim FlipString As String
+            Dim flipFlag As String
             Dim pToRampColor As IRgbColor
 
             Dim pAlgoColorRamp As IAlgorithmicColorRamp
@@ -282,27 +279,27 @@ Partial Public Class frmColorTool
             ' Each class adds a two-step part whose start and end are the same color, so every
             ' part is one flat band and the finished ramp has one part per class.
             pAlgoColorRamp.Size = 2
-            FlipString = "f"
-            If Button3.Tag = "Un-Flip Ramp" Then FlipString = "t"
+            flipFlag = "f"
+            If Button3.Tag = "Un-Flip Ramp" Then flipFlag = "t"
 
-            Dim FlipString2 As String
-            Dim pRamp As String
+            Dim greysFlag As String
+            Dim rampType As String
             If RadioButton5.Checked = True Then
-                pRamp = "Seq"
+                rampType = "Seq"
             ElseIf RadioButton6.Checked = True Then
-                pRamp = "Qua"
-            Else : pRamp = "Div"
+                rampType = "Qua"
+            Else : rampType = "Div"
             End If
             If RadioButton8.Checked = False Then
-                FlipString2 = "N"
-            Else : FlipString2 = "Y"
+                greysFlag = "N"
+            Else : greysFlag = "Y"
             End If
 
             ' The name packs class count, digits, ramp flip flag, ramp type, outline flag and
             ' scheme. For example, 5 classes, 2 digits, unflipped, qualitative, RadioButton8 off
             ' and "(Pastel1)" give "CTP Custom Ramp-52fQuaN_(Pastel1)". The gallery lookup and the
             ' renderer build this same string and must stay identical to it.
-            pMultiPartRamp.Name = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & FlipString & pRamp & FlipString2 & "_" & ComboBox3.Text
+            pMultiPartRamp.Name = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & flipFlag & rampType & greysFlag & "_" & ComboBox3.Text
             pMultiPartRamp.Size = classes
             Dim symb As ISimpleFillSymbol
             ' Colors come from Label1 to Label10 in order, so class j takes the back color of
@@ -334,7 +331,7 @@ Partial Public Class frmColorTool
 
                 pAlgoColorRamp.FromColor = pToRampColor
                 pAlgoColorRamp.ToColor = pToRampColor
-                pAlgoColorRamp.CreateRamp(Created)
+                pAlgoColorRamp.CreateRamp(rampCreated)
                 pMultiPartRamp.AddRamp(pAlgoColorRamp)
 
                 symb = New SimpleFillSymbolClass
@@ -350,7 +347,7 @@ Partial Public Class frmColorTool
                     Else : userclass = j - 1
                     End If
 
-                    If pRamp = "Seq" Then
+                    If rampType = "Seq" Then
                         Try
                             ' The middle class (odd counts only) and those above it get dark
                             ' outlines, lower ones light. For 5 classes, 0 and 1 are light and 2
@@ -365,7 +362,7 @@ Partial Public Class frmColorTool
                             Debug.WriteLine(ex.Message & "CB color selection")
                         End Try
 
-                    ElseIf pRamp = "Qua" Then
+                    ElseIf rampType = "Qua" Then
                         Dim ReturnRampStyle As String
                         ReturnRampStyle = ComboBox3.Text
                         ' A scheme name not listed here leaves Label16, and so the outline, as the
@@ -391,7 +388,7 @@ Partial Public Class frmColorTool
                             Else : Label16.BackColor = Color.FromArgb(102, 102, 102)
                             End If
                         End If
-                    ElseIf pRamp = "Div" Then
+                    ElseIf rampType = "Div" Then
                         ' Above 7 classes the two outermost classes at each end get light
                         ' outlines, otherwise only one at each end. With 9 classes that is 0, 1, 7
                         ' and 8.
@@ -410,8 +407,8 @@ Partial Public Class frmColorTool
                     ' This reads back from Label16, which the branches above overwrite, so the
                     ' swatch ends showing the last class's outline color and the next run starts
                     ' from it.
-                    color1.RGB = RGB(Label16.BackColor.R, Label16.BackColor.G, Label16.BackColor.B)
-                    pLineSym.Color = color1
+                    outlineColor.RGB = RGB(Label16.BackColor.R, Label16.BackColor.G, Label16.BackColor.B)
+                    pLineSym.Color = outlineColor
                 End If
                 symb.Outline = pLineSym
                 pClassBreaksRenderer.Symbol(j - 1) = symb
@@ -428,7 +425,7 @@ Partial Public Class frmColorTool
 
                 Exit Sub
             End If
-            pMultiPartRamp.CreateRamp(Created)
+            pMultiPartRamp.CreateRamp(rampCreated)
             Dim pStyleGallery As StyleGallery
             pStyleGallery = New StyleGallery
 
@@ -446,7 +443,7 @@ Partial Public Class frmColorTool
 
             While found = False And Not pStyleGalleryItem Is Nothing
                 Dim foundname As String = pStyleGalleryItem.Name
-                found = (foundname = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & FlipString & pRamp & FlipString2 & "_" & ComboBox3.Text)
+                found = (foundname = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & flipFlag & rampType & greysFlag & "_" & ComboBox3.Text)
                 If found = True Then pStyleGallery.RemoveItem(pStyleGalleryItem)
                 pStyleGalleryItem = pEnumStyleGalleryItem.Next()
             End While
@@ -458,7 +455,7 @@ Partial Public Class frmColorTool
 
             ' The renderer refers to the ramp by name, so this must match the name saved to the
             ' gallery above.
-            pClassBreaksUIProps.ColorRamp = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & FlipString & pRamp & FlipString2 & "_" & ComboBox3.Text
+            pClassBreaksUIProps.ColorRamp = "CTP Custom Ramp" & "-" & ComboBox5.Text & ComboBox6.Text & flipFlag & rampType & greysFlag & "_" & ComboBox3.Text
             pLyr.Renderer = pClassBreaksRenderer
             pLegendItem.LegendGroup(0).Heading = HeadingName
         Catch ex As Exception

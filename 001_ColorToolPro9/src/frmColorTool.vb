@@ -43,7 +43,7 @@ Partial Public Class frmColorTool
     'The colour tables that getRamp fills: colorN holds the N classes of the chosen scheme.
     Private color3(2), color4(3), color5(4), color6(5), color7(6), color8(7), color9(8), color10(9) As String
     'Set by CreateRamp when a colour ramp is made.
-    Private Created As Boolean
+    Private rampCreated As Boolean
 
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
