@@ -261,7 +261,7 @@ Partial Public Class frmColorTool
             FindLegend = FindLegend(pGc, pelem)
         End Try
     End Function
-    Private Sub Button2_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         'This sub handles the 'Copy From' button
         Try
             Dim f As CopyFrom

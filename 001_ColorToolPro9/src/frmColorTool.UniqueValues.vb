@@ -14,8 +14,6 @@ Imports ESRI.ArcGIS.CartoUI
 Partial Public Class frmColorTool
     Inherits System.Windows.Forms.Form
 
-#Region "Class Level Variables"
-#End Region
     ''' <summary>
     ''' Builds a unique-value renderer for pLyr from the saved value/label file and the ten colour
     ''' swatches, stores the colours as a custom ramp in the style gallery, then sets ComboBox1's
@@ -24,11 +22,11 @@ Partial Public Class frmColorTool
     Private Sub UniqueValuesRender(ByVal classes As Integer, ByVal pLyr As IGeoFeatureLayer, ByVal HeadingName As String)
         Try
             Dim pDoc As IMxDocument = m_app.Document
-            Dim MapCnt As Integer
-            Dim FrameCnt As Integer
-            GetMyFrame(MapCnt, FrameCnt)
+            Dim mapIndex As Integer
+            Dim layerIndex As Integer
+            GetMyFrame(mapIndex, layerIndex)
 
-            Dim pMap As IMap = pDoc.Maps.Item(MapCnt)
+            Dim pMap As IMap = pDoc.Maps.Item(mapIndex)
             Dim pUnqVal As IUniqueValueRenderer = New UniqueValueRenderer
             Dim arrValues As ESRI.ArcGIS.esriSystem.Array
             Dim arrLabels As ESRI.ArcGIS.esriSystem.Array
@@ -102,34 +100,34 @@ Partial Public Class frmColorTool
                 ''''''''''''''''''''''''''''''''''''''''''
                 'Set up variables to build ramp
                 '''''''''''''''''''''''''''''''''''''''''
-                Dim strFlip As String = "f"
+                Dim flipFlag As String = "f"
                 If Me.Button3.Tag = "Un-Flip Ramp" Then
-                    strFlip = "t"
+                    flipFlag = "t"
                 End If
                 pClrRmp = New MultiPartColorRamp
 
-                Dim strType As String
+                Dim rampType As String
                 If RadioButton5.Checked = True Then
-                    strType = "Seq"
+                    rampType = "Seq"
                 Else
                     If RadioButton6.Checked = True Then
-                        strType = "Qua"
+                        rampType = "Qua"
                     Else
-                        strType = "Div"
+                        rampType = "Div"
                     End If
                 End If
 
-                Dim strClrType As String = "N"
-                If RadioButton8.Checked = True Then strClrType = "Y"
+                Dim greysFlag As String = "N"
+                If RadioButton8.Checked = True Then greysFlag = "Y"
 
                 ' The name packs the two combo selections, the flip flag, the type, the auto flag
                 ' and the scheme name. The gallery search below rebuilds the same string, so the
                 ' two must stay identical or old ramps pile up.
-                pClrRmp.Name = "CTP Custom Ramp" & "-" & Me.ComboBox5.Text & ComboBox6.Text & strFlip & strType & strClrType & "_" & Me.ComboBox3.Text
+                pClrRmp.Name = "CTP Custom Ramp" & "-" & Me.ComboBox5.Text & ComboBox6.Text & flipFlag & rampType & greysFlag & "_" & Me.ComboBox3.Text
                 pClrRmp.Size = classes
-                Dim record As IRgbColor = New RgbColor
+                Dim classColor As IRgbColor = New RgbColor
 
-                Dim j As Object = 0
+                Dim j As Integer = 0
                 Dim i As Integer
 
                 Dim myMod As Integer
@@ -144,50 +142,50 @@ Partial Public Class frmColorTool
                     myMod = j Mod 10
                     Select Case myMod
                         Case 1
-                            record = rgb1
+                            classColor = rgb1
                         Case 2
-                            record = rgb2
+                            classColor = rgb2
                         Case 3
-                            record = rgb3
+                            classColor = rgb3
                         Case 4
-                            record = rgb4
+                            classColor = rgb4
                         Case 5
-                            record = rgb5
+                            classColor = rgb5
                         Case 6
-                            record = rgb6
+                            classColor = rgb6
                         Case 7
-                            record = rgb7
+                            classColor = rgb7
                         Case 8
-                            record = rgb8
+                            classColor = rgb8
                         Case 9
-                            record = rgb9
+                            classColor = rgb9
                         Case 0
-                            record = rgb0
+                            classColor = rgb0
                     End Select
 
                     If RadioButton8.Checked = True Then 'Automatic color selection
-                        Dim strColor As Integer
+                        Dim position As Integer
                         If Me.Button3.Tag = "Flip Ramp" Then
                             ' With classes = 5, i = 1..5 gives 5,4,3,2,6. The 6 is reset to 1, so
                             ' the order is reversed within each cycle.
-                            strColor = classes - (i Mod classes) + 1  'Reverse sequence if ramp is flipped
-                            If strColor > classes Then strColor = 1
+                            position = classes - (i Mod classes) + 1  'Reverse sequence if ramp is flipped
+                            If position > classes Then position = 1
                         Else
                             ' With classes = 5, i = 1..6 gives 1,2,3,4,5,1 once 0 is mapped to
                             ' classes.
-                            strColor = i Mod classes
-                            If strColor = 0 Then strColor = classes
+                            position = i Mod classes
+                            If position = 0 Then position = classes
 
                         End If
 
-                        If strType = "Seq" Then 'Sequential colors
+                        If rampType = "Seq" Then 'Sequential colors
                             Try
                                 ' From the middle class upward the outline is dark (102), and
                                 ' below it light (204). With classes = 5, positions 1 and 2 are
                                 ' light and 3 to 5 are dark.
-                                If strColor * 2 = classes + 1 Then
+                                If position * 2 = classes + 1 Then
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
-                                ElseIf strColor * 2 < classes + 1 Then
+                                ElseIf position * 2 < classes + 1 Then
                                     Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                 Else
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
@@ -195,7 +193,7 @@ Partial Public Class frmColorTool
                             Catch ex As Exception
                                 Debug.WriteLine(ex.Message)
                             End Try
-                        ElseIf strType = "Qua" Then 'Qualitative colors
+                        ElseIf rampType = "Qua" Then 'Qualitative colors
 
                             Select Case Me.ComboBox3.Text
                                 Case "Dark Variety (Set1)"
@@ -218,17 +216,17 @@ Partial Public Class frmColorTool
                                 Case "Blues-Greens-Reds-Oranges (Paired)"
                                     ' With an odd class count the position is shifted by one,
                                     ' which flips the light/dark alternation of pairs.
-                                    If classes Mod 2 = 1 Then strColor = strColor + 1
-                                    If strColor Mod 2 = 1 Then
+                                    If classes Mod 2 = 1 Then position = position + 1
+                                    If position Mod 2 = 1 Then
                                         Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
                                     Else
                                         Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                     End If
 
                                 Case "(Accent)"
-                                    If strColor <= classes - 5 And Not Me.Button3.Tag = "Flip Ramp" Then
+                                    If position <= classes - 5 And Not Me.Button3.Tag = "Flip Ramp" Then
                                         Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
-                                    ElseIf Me.Button3.Tag = "Flip Ramp" And strColor <= classes - 5 Then
+                                    ElseIf Me.Button3.Tag = "Flip Ramp" And position <= classes - 5 Then
                                         Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                     Else
                                         Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
@@ -238,18 +236,18 @@ Partial Public Class frmColorTool
 
                             End Select
 
-                        ElseIf strType = "Div" Then 'Diverging colors
+                        ElseIf rampType = "Div" Then 'Diverging colors
                             ' Above seven classes the two lowest and the two highest positions get
                             ' the light outline. Otherwise only the ends do. Positions run from 1 to
                             ' classes.
                             If classes > 7 Then
-                                If strColor = 1 Or strColor = 2 Or strColor = classes - 1 Or strColor = classes Then
+                                If position = 1 Or position = 2 Or position = classes - 1 Or position = classes Then
                                     Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                 Else
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
                                 End If
                             Else
-                                If strColor = 1 Or strColor = classes Then
+                                If position = 1 Or position = classes Then
                                     Me.Label16.BackColor = Color.FromArgb(204, 204, 204)
                                 Else
                                     Me.Label16.BackColor = Color.FromArgb(102, 102, 102)
@@ -270,7 +268,7 @@ Partial Public Class frmColorTool
                     ' Add the value
                     ''''''''''''''''''
                     Dim objSFS As ISimpleFillSymbol = New SimpleFillSymbol
-                    objSFS.Color = record
+                    objSFS.Color = classColor
                     objSFS.Outline = spl
                     ' arrValues and arrLabels are zero-based, while i runs from 1.
                     pUnqVal.AddValue(arrValues.Element(i - 1), "", objSFS)
@@ -286,8 +284,8 @@ Partial Public Class frmColorTool
                     ' A two-stop ramp from a colour to itself adds one solid band per value to the
                     ' multipart ramp.
                     ramp2.Size = 2
-                    ramp2.FromColor = record
-                    ramp2.ToColor = record
+                    ramp2.FromColor = classColor
+                    ramp2.ToColor = classColor
                     '
                     Dim ok2 As Boolean
                     ramp2.CreateRamp(ok2)
@@ -314,7 +312,7 @@ Partial Public Class frmColorTool
                 ' removed before the new one is added.
                 While found = False And Not sgItem Is Nothing
                     Dim testclrs As String = sgItem.Name
-                    If testclrs = "CTP Custom Ramp" & "-" & Me.ComboBox5.Text & ComboBox6.Text & strFlip & strType & strClrType & "_" & Me.ComboBox3.Text Then
+                    If testclrs = "CTP Custom Ramp" & "-" & Me.ComboBox5.Text & ComboBox6.Text & flipFlag & rampType & greysFlag & "_" & Me.ComboBox3.Text Then
                         found = True
                         sg.RemoveItem(sgItem)
                     End If
@@ -416,14 +414,14 @@ Partial Public Class frmColorTool
         Try
             Dim pDoc As IMxDocument = m_app.Document
 
-            Dim MapCnt As Integer
-            Dim LryCnt As Integer
+            Dim mapIndex As Integer
+            Dim layerIndex As Integer
 
-            GetMyFrame(MapCnt, LryCnt)
+            GetMyFrame(mapIndex, layerIndex)
 
-            Dim pMap As IMap = pDoc.Maps.Item(MapCnt)
+            Dim pMap As IMap = pDoc.Maps.Item(mapIndex)
             Dim pFeatLayer As IFeatureLayer
-            pFeatLayer = pMap.Layer(LryCnt)
+            pFeatLayer = pMap.Layer(layerIndex)
             Dim pRow As IRow
             Dim pDisplayTable As IDisplayTable
             pDisplayTable = pFeatLayer
@@ -496,7 +494,7 @@ Partial Public Class frmColorTool
         End If
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' GroupBox13 is usable only while CheckBox1 is checked.
         Me.GroupBox13.Enabled = Me.CheckBox1.Checked
     End Sub
