@@ -127,7 +127,7 @@ Partial Public Class frmColorTool
             Dim pMxDoc As IMxDocument
             pMxDoc = m_app.Document
             Dim pMap As IMap
-            Dim pFeatLayer As ILayer
+            Dim pLayer As ILayer
             Dim i, j As Integer
             ListBox1.Items.Clear()
             CheckDuplicateNames(pMxDoc)
@@ -135,8 +135,8 @@ Partial Public Class frmColorTool
 
             For i = 0 To pMxDoc.Maps.Count - 1
                 For j = 0 To pMxDoc.Maps.Item(i).LayerCount - 1
-                    pFeatLayer = pMxDoc.Maps.Item(i).Layer(j)
-                    ListBox1.Items.Add(pFeatLayer.Name)
+                    pLayer = pMxDoc.Maps.Item(i).Layer(j)
+                    ListBox1.Items.Add(pLayer.Name)
                 Next
             Next
             GetSelectedLayers(pMxDoc)
@@ -152,7 +152,6 @@ Partial Public Class frmColorTool
     ''' </summary>
     Private Sub CheckDuplicateNames(ByVal pMxDoc As IMxDocument)
         Dim jstart As Integer = 1
-        Dim dupCount As Integer = 2
         Dim i As Integer = 0
         Dim k As Integer = 0
         Dim j As Integer
@@ -172,7 +171,6 @@ Partial Public Class frmColorTool
                             If pMxDoc.Maps.Item(i).Layer(j).Name = pMxDoc.Maps.Item(k).Layer(jstart).Name Then
                                 pMxDoc.Maps.Item(k).Layer(jstart).Name = (pMxDoc.Maps.Item(k).Layer(jstart).Name + " ")
 
-                                dupCount = (dupCount + 1)
                             End If
                         Next
                     Next
@@ -307,13 +305,13 @@ Partial Public Class frmColorTool
             Dim map As IMap
             map = pMxDoc.Maps(frame)
 
-            Dim p As Boolean = False
-            Dim g As Integer
-            For g = 0 To ListBox1.Items.Count - 1
-                If ListBox1.GetSelected(g) Then p = True
+            Dim layerSelected As Boolean = False
+            Dim index As Integer
+            For index = 0 To ListBox1.Items.Count - 1
+                If ListBox1.GetSelected(index) Then layerSelected = True
             Next
 
-            If p = False Then
+            If layerSelected = False Then
                 ComboBox1.Items.Clear()
                 ComboBox7.Items.Clear()
                 Button1.Enabled = False
@@ -323,9 +321,9 @@ Partial Public Class frmColorTool
 
             ' Keeps the current field choice across the refill. The placeholder is used when the
             ' box is empty, so it won't match and the first field is chosen.
-            Dim t As String = "changabletext"
+            Dim previousField As String = "changabletext"
             If (ComboBox1.Text.Length > 0) Then
-                t = ComboBox1.Text
+                previousField = ComboBox1.Text
             End If
 
             Button1.Enabled = True
@@ -338,10 +336,10 @@ Partial Public Class frmColorTool
             addLayerFields(map.Layer(item))
 
             If ComboBox1.Items.Count > 0 Then
-                ComboBox1.Text = t
+                ComboBox1.Text = previousField
                 ' The previous field is not on this layer, so the first one is taken and pink
                 ' flags the changed choice.
-                If ComboBox1.Text <> t Then
+                If ComboBox1.Text <> previousField Then
                     ComboBox1.SelectedIndex = 0
                     ComboBox1.BackColor = Color.Pink
                 Else
@@ -461,57 +459,56 @@ Partial Public Class frmColorTool
 
     Public Sub getColors()
         Dim i As Integer = 0
-        Dim templine As String = ""
-        Dim seq(35) As String
+        Dim schemes(35) As String
         Dim comma As String = ","
         i = 0
         Try
             ' Each entry is "name,type,class count". The type must be qual, seq or div for
             ' addcolors to filter it, and a comma inside a name would shift the fields.
-            seq(0) = "(Accent),qual,8"
-            seq(1) = "Light Blue-Dark Blue (Blues),seq,9"
-            seq(2) = "Brown-Green (BrBG),div,10"
-            seq(3) = "Blue-Green (BuGn),seq,9"
-            seq(4) = "Blue-Purple (BuPu),seq,9"
-            seq(5) = "Various Dark (Dark2),qual,8"
-            seq(6) = "Green-Blue (GnBu),seq,9"
-            seq(7) = "Light Green-Dark Green (Greens),seq,9"
-            seq(8) = "Light Grey-Dark Grey (Greys),seq,9"
-            seq(9) = "Light Orange-Dark Orange (Oranges),seq,9"
-            seq(10) = "Orange-Red (OrRd),seq,9"
-            seq(11) = "Blues-Greens-Reds-Oranges (Paired),qual,10"
-            seq(12) = "(Pastel1),qual,9"
-            seq(13) = "(Pastel2),qual,8"
-            seq(14) = "Pink-Yellow-Green (PiYG),div,10"
-            seq(15) = "Purple-Green (PRGn),div,10"
-            seq(16) = "Purple-Blue (PuBu),seq,9"
-            seq(17) = "Purple-Blue-Green (PuBuGn),seq,9"
-            seq(18) = "Purple-Orange (PuOr),div,10"
-            seq(19) = "Purple-Red (PuRd),seq,9"
-            seq(20) = "Light Purple-Dark Purple (Purples),seq,9"
-            seq(21) = "Red-Blue (RdBu),div,10"
-            seq(22) = "Red-Grey (RdGy),div,10"
-            seq(23) = "Red-Purple (RdPu),seq,9"
-            seq(24) = "Light Red-Dark Red (Reds),seq,9"
-            seq(25) = "Red-Yellow-Blue (RdYlBu),div,10"
-            seq(26) = "Red-Yellow-Green (RdYlGn),div,10"
-            seq(27) = "Dark Variety (Set1),qual,9"
-            seq(28) = "Medium Variety (Set2),qual,8"
-            seq(29) = "Light Variety (Set3),qual,10"
-            seq(30) = "Red-Yellow-Blue (Spectral),div,10"
-            seq(31) = "Yellow-Green (YlGn),seq,9"
-            seq(32) = "Yellow-Green-Blue (YlGnBu),seq,9"
-            seq(33) = "Yellow-Orange-Brown (YlOrBr),seq,9"
-            seq(34) = "Yellow-Orange-Red (YlOrRd),seq,9"
-            Dim comma2 As Object
+            schemes(0) = "(Accent),qual,8"
+            schemes(1) = "Light Blue-Dark Blue (Blues),seq,9"
+            schemes(2) = "Brown-Green (BrBG),div,10"
+            schemes(3) = "Blue-Green (BuGn),seq,9"
+            schemes(4) = "Blue-Purple (BuPu),seq,9"
+            schemes(5) = "Various Dark (Dark2),qual,8"
+            schemes(6) = "Green-Blue (GnBu),seq,9"
+            schemes(7) = "Light Green-Dark Green (Greens),seq,9"
+            schemes(8) = "Light Grey-Dark Grey (Greys),seq,9"
+            schemes(9) = "Light Orange-Dark Orange (Oranges),seq,9"
+            schemes(10) = "Orange-Red (OrRd),seq,9"
+            schemes(11) = "Blues-Greens-Reds-Oranges (Paired),qual,10"
+            schemes(12) = "(Pastel1),qual,9"
+            schemes(13) = "(Pastel2),qual,8"
+            schemes(14) = "Pink-Yellow-Green (PiYG),div,10"
+            schemes(15) = "Purple-Green (PRGn),div,10"
+            schemes(16) = "Purple-Blue (PuBu),seq,9"
+            schemes(17) = "Purple-Blue-Green (PuBuGn),seq,9"
+            schemes(18) = "Purple-Orange (PuOr),div,10"
+            schemes(19) = "Purple-Red (PuRd),seq,9"
+            schemes(20) = "Light Purple-Dark Purple (Purples),seq,9"
+            schemes(21) = "Red-Blue (RdBu),div,10"
+            schemes(22) = "Red-Grey (RdGy),div,10"
+            schemes(23) = "Red-Purple (RdPu),seq,9"
+            schemes(24) = "Light Red-Dark Red (Reds),seq,9"
+            schemes(25) = "Red-Yellow-Blue (RdYlBu),div,10"
+            schemes(26) = "Red-Yellow-Green (RdYlGn),div,10"
+            schemes(27) = "Dark Variety (Set1),qual,9"
+            schemes(28) = "Medium Variety (Set2),qual,8"
+            schemes(29) = "Light Variety (Set3),qual,10"
+            schemes(30) = "Red-Yellow-Blue (Spectral),div,10"
+            schemes(31) = "Yellow-Green (YlGn),seq,9"
+            schemes(32) = "Yellow-Green-Blue (YlGnBu),seq,9"
+            schemes(33) = "Yellow-Orange-Brown (YlOrBr),seq,9"
+            schemes(34) = "Yellow-Orange-Red (YlOrRd),seq,9"
+            Dim parts As Object
             ' colornames, colortypes and colornum must already hold at least 35 entries. Otherwise
             ' the exception closes the form.
             For r As Integer = 0 To 34
-                comma2 = Split(seq(r), comma, -1)
-                colornames(i) = comma2(0)
-                colortypes(i) = comma2(1)
+                parts = Split(schemes(r), comma, -1)
+                colornames(i) = parts(0)
+                colortypes(i) = parts(1)
                 ' The count text is converted implicitly to Integer.
-                colornum(i) = comma2(2)
+                colornum(i) = parts(2)
                 i = i + 1
             Next
         Catch ex As Exception

@@ -235,31 +235,28 @@ Partial Public Class frmColorTool
     End Function
 
 
-#Region " Private Member Variables "
-
-#End Region
     Private hascolors As Boolean
     Public Function validateLayers() As Boolean
         'used to verify that the listbox contains all of the layers in the 2 frames.  to be used after each symbology window opens
         'cases when call is not necessary
         ' the user selects single symbology
         ' the user just finished the rule window
-        Dim m_doc As MxDocument
-        m_doc = m_app.Document
-        Dim m_map As IMap
+        Dim pMxDoc As MxDocument
+        pMxDoc = m_app.Document
+        Dim pMap As IMap
         Dim i As Integer, j As Integer
         Dim isgood As Boolean = True
         Dim count As Integer = 0
         Try
             'This error checking code is resource intensive
             'only use it if you really have to
-            For j = 0 To m_doc.Maps.Count - 1
-                m_map = m_doc.Maps(j)
-                For i = 0 To m_map.LayerCount - 1
+            For j = 0 To pMxDoc.Maps.Count - 1
+                pMap = pMxDoc.Maps(j)
+                For i = 0 To pMap.LayerCount - 1
                     ' Layers of all maps are compared in order against the list, using a running
                     ' index across frames. The first mismatch stops the scan, and so does a layer
                     ' beyond the end of the list.
-                    If count >= ListBox1.Items.Count OrElse m_map.Layer(i).Name <> ListBox1.Items.Item(count) Then
+                    If count >= ListBox1.Items.Count OrElse pMap.Layer(i).Name <> ListBox1.Items.Item(count) Then
                         'allows initial conditions to be handled
                         isgood = False
                         GoTo skip
@@ -343,7 +340,7 @@ skip:
             If ComboBox3.Items.Count > 0 Then
                 'Function now handles color ramps within the default color ramps
 
-                Dim y As Integer = ComboBox5.SelectedIndex
+                Dim previousIndex As Integer = ComboBox5.SelectedIndex
                 hascolors = True
                 ' Takes the text between the first "(" and the final character. For "Ab(Cd)", with
                 ' length 6 and "(" at 3, Mid starts at 4 and takes 2 characters, giving "Cd".
@@ -352,8 +349,8 @@ skip:
                 ' The earlier count is kept if it still exists. Otherwise the largest count is
                 ' chosen and the box turns pink. For example, an old index of 7 with only 5 items
                 ' gives index 4.
-                If ComboBox5.Items.Count >= y + 1 Then
-                    ComboBox5.SelectedIndex = y
+                If ComboBox5.Items.Count >= previousIndex + 1 Then
+                    ComboBox5.SelectedIndex = previousIndex
                 Else
                     ComboBox5.SelectedIndex = ComboBox5.Items.Count - 1
                     ComboBox5.BackColor = Color.Pink
@@ -443,30 +440,30 @@ skip:
     End Sub
 
     Public Sub multiCB(ByVal classes As Integer, ByVal HeaderName As String, ByVal ExclusionValue As String, ByVal ExclusionText As String, ByVal pcolor As IRgbColor)
-        Dim m_doc As MxDocument
-        m_doc = m_app.Document
+        Dim pMxDoc As MxDocument
+        pMxDoc = m_app.Document
         Dim iFrame As Integer, iLayer As Integer
         GetMyFrame(iFrame, iLayer)
-        Dim m_map As IMap = m_doc.Maps(iFrame)
+        Dim pMap As IMap = pMxDoc.Maps(iFrame)
 
         ' The VB bound gives Items.Count + 1 slots.
         Dim arr(ListBox1.Items.Count) As String
         Try
             Dim fLayer As IGeoFeatureLayer
-            fLayer = m_map.Layer(iLayer)
+            fLayer = pMap.Layer(iLayer)
             ' Styling is applied first, so the ramp names gathered below already include the new
             ' one before removeOldRamps runs.
             CB(classes, fLayer, HeaderName, ExclusionValue, ExclusionText, pcolor)
             ' One slot per list entry, counted across all maps as the list is.
             Dim n As Integer = 0
-            For s = 0 To m_doc.Maps.Count - 1
-                m_map = m_doc.Maps(s)
-                For t = 0 To m_map.LayerCount - 1
+            For s = 0 To pMxDoc.Maps.Count - 1
+                pMap = pMxDoc.Maps(s)
+                For t = 0 To pMap.LayerCount - 1
                     Try
                         ' Non-feature layers, layers without a renderer, and renderers that are
                         ' not class breaks all fail here or on the cast below. Each of them is
                         ' recorded as "none".
-                        fLayer = m_map.Layer(t)
+                        fLayer = pMap.Layer(t)
                         If Not (fLayer.Renderer Is Nothing) Then
                             Dim cbProps As IClassBreaksUIProperties
                             cbProps = fLayer.Renderer
@@ -482,8 +479,8 @@ skip:
             Next
             removeOldRamps(arr)
             ' The table of contents and the view are both updated so that the new symbology shows.
-            m_doc.UpdateContents()
-            m_doc.ActiveView.Refresh()
+            pMxDoc.UpdateContents()
+            pMxDoc.ActiveView.Refresh()
         Catch ex As Exception
             Debug.WriteLine("ERR- MultiCB " & ex.Message)
         End Try
