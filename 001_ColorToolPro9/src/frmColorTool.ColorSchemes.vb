@@ -31,17 +31,10 @@ Partial Public Class frmColorTool
     ''' table.
     ''' </summary>
     Sub getRamp(ByVal colorName As String)
-        Dim errorCode As String = ""
-        Dim boolError As Boolean
-        Dim str1 As String = "hi"
-        Dim delimit As String = ","
-        boolError = False
-        Dim ndx As Integer = 0
         ' Any exception raised while a table is being written, including an out-of-range slot,
         ' jumps to the Catch below. In that case groupBoxSetup is never reached, so the selector
         ' is not updated for this palette.
         Try
-            Dim color(12, 10) As String
             ' Nothing matches no Case label because Visual Basic compares a Nothing string as "".
             ' So a Nothing or empty name takes the Case Else path, as any unlisted name does.
             Select Case colorName
