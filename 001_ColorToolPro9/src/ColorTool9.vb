@@ -111,8 +111,7 @@ Public Class ColorTool9
 
     Public ReadOnly Property HelpFile() As String Implements ESRI.ArcGIS.SystemUI.ICommand.HelpFile
         Get
-            Dim path As String = Nothing
-            Return path
+            Return Nothing
         End Get
     End Property
 

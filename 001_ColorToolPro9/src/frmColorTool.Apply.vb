@@ -139,15 +139,15 @@ Partial Public Class frmColorTool
             ' colour.
             If Me.CheckBox1.Checked = True Then
 
-                Dim rRGB As IRgbColor
-                rRGB = New RgbColor
+                Dim exclusionColor As IRgbColor
+                exclusionColor = New RgbColor
                 ' RGB packs the channels as R + G*256 + B*65536, so pure red (255,0,0) gives 255
                 ' and pure blue gives 16711680.
-                rRGB.RGB = RGB(Me.Button7.BackColor.R, Me.Button7.BackColor.G, Me.Button7.BackColor.B)
+                exclusionColor.RGB = RGB(Me.Button7.BackColor.R, Me.Button7.BackColor.G, Me.Button7.BackColor.B)
                 If validateLayers() Then
 
                     'actually apply the symbology to layer...
-                    multiCB(CInt(ComboBox5.Text), ComboBox1.Text, Me.TextBox2.Text, "Exclusion", rRGB)
+                    multiCB(CInt(ComboBox5.Text), ComboBox1.Text, Me.TextBox2.Text, "Exclusion", exclusionColor)
 
                 End If
 
@@ -184,13 +184,13 @@ Partial Public Class frmColorTool
         'Added 10/27/05
         Dim layerIndex As Integer, pMap As IMap
         Dim pMxDoc As IMxDocument
-        Dim dimg As Integer
+        Dim mapIndex As Integer
 
         Try
             pMxDoc = m_app.Document
-            GetMyFrame(dimg, layerIndex)
+            GetMyFrame(mapIndex, layerIndex)
 
-            pMap = pMxDoc.Maps(dimg)
+            pMap = pMxDoc.Maps(mapIndex)
 
             'get the legend
             Dim pGc As IGraphicsContainer
@@ -376,11 +376,9 @@ Partial Public Class frmColorTool
                 If IsNothing(myvalfrm) = True Then
                     myvalfrm = New AddValuesfrm(Me, m_app)
                     'called to make sure our main arcmap win stays behind window...
-                    Dim hwnd As IntPtr
-                    hwnd = myvalfrm.Handle
                     ' -8 is the Win32 GWL_HWNDPARENT index, so this makes the ArcMap window the
                     ' owner of this form.
-                    SetWindowLong(hwnd.ToInt32(), -8, m_app.hWnd)
+                    SetWindowLong(myvalfrm.Handle.ToInt32(), -8, m_app.hWnd)
                 End If
                 ' displayUVRform decides whether the values dialog opens right away or the form
                 ' stays hidden until OK or Apply.
