@@ -385,20 +385,20 @@ Public Class AddValuesfrm
     Friend Sub writeToFile()
         Try
 
-                Dim fso, f, path
-                fso = CreateObject("Scripting.FileSystemObject")
-                path = "C:\ctp_data"
-                If Not fso.FolderExists(path) Then
-                    fso.CreateFolder(path)
+            Dim fso, path
+            fso = CreateObject("Scripting.FileSystemObject")
+            path = "C:\ctp_data"
+            If Not fso.FolderExists(path) Then
+                fso.CreateFolder(path)
             End If
             fso = Nothing
-                Dim objWriter As New System.IO.StreamWriter("C:\ctp_data\unique.ctp")
-                'The code that writes the values and names to the unique.ctp file
-                For i = 0 To ListBox1.Items.Count - 1
-                    objWriter.WriteLine(ListBox1.Items(i))
-                    objWriter.WriteLine(ListBox2.Items(i))
-                Next i
-                objWriter.Close()
+            Dim objWriter As New System.IO.StreamWriter("C:\ctp_data\unique.ctp")
+            'The code that writes the values and names to the unique.ctp file
+            For i = 0 To ListBox1.Items.Count - 1
+                objWriter.WriteLine(ListBox1.Items(i))
+                objWriter.WriteLine(ListBox2.Items(i))
+            Next i
+            objWriter.Close()
         Catch ex As Exception
             Debug.WriteLine("ERR-AV_WriteToFile " & ex.Message)
         End Try
