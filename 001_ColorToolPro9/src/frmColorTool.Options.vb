@@ -1,3 +1,4 @@
+Imports ESRI.ArcGIS.Geodatabase
 Partial Public Class frmColorTool
     Inherits System.Windows.Forms.Form
 
@@ -13,8 +14,8 @@ Partial Public Class frmColorTool
                 ' fieldtype must list the field types in the same order as the items in ComboBox7.
                 ' An index of -1 (nothing selected) throws here, and the exception is caught
                 ' below.
-                If fieldtype.Element(ComboBox7.SelectedIndex) = 4 Then
-                    ' Type 4 values are wrapped in single quotes, and embedded quotes are doubled
+                If fieldtype.Element(ComboBox7.SelectedIndex) = esriFieldType.esriFieldTypeString Then
+                    ' String values are wrapped in single quotes, and embedded quotes are doubled
                     ' to keep one literal, e.g. it's becomes 'it''s'.
                     TextBox2.Text = TextBox2.Text & " OR " & ComboBox7.Text & " " & ComboBox8.Text & " '" & Exclusion.Text.Replace("'", "''") & "'"
                 Else
@@ -23,7 +24,7 @@ Partial Public Class frmColorTool
                     TextBox2.Text = TextBox2.Text & " OR " & ComboBox7.Text & " " & ComboBox8.Text & " " & Exclusion.Text & ""
                 End If
             Else
-                If fieldtype.Element(ComboBox7.SelectedIndex) = 4 Then
+                If fieldtype.Element(ComboBox7.SelectedIndex) = esriFieldType.esriFieldTypeString Then
                     TextBox2.Text = ComboBox7.Text & " " & ComboBox8.Text & " '" & Exclusion.Text.Replace("'", "''") & "'"
                 Else
                     TextBox2.Text = ComboBox7.Text & " " & ComboBox8.Text & " " & Exclusion.Text & ""
