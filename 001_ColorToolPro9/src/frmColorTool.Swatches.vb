@@ -164,7 +164,7 @@ Partial Public Class frmColorTool
         Dim sDecimPart As String
         Dim fTemp As Double
         Dim sVal As String
-        Dim lWhole As String
+        Dim sWhole As String
         Try
             ' Written with the invariant culture, so the separator is "." whatever the current
             ' culture writes, as Val reads it.
@@ -180,7 +180,7 @@ Partial Public Class frmColorTool
             End If
 
             ' the whole number part
-            lWhole = Mid(sVal, 1, InStr(1, sVal, SEP) - 1)
+            sWhole = Mid(sVal, 1, InStr(1, sVal, SEP) - 1)
 
             ' the decimal part
             sDecimPart = Mid(sVal, InStr(1, sVal, SEP))
@@ -222,13 +222,13 @@ Partial Public Class frmColorTool
                     If Mid(sDecimPart, 1, 1) <> "1" Then
                         sDecimPart = Mid(sDecimPart, 2)
                     Else
-                        lWhole = CStr(Val(lWhole) + Math.Sign(dVal))
+                        sWhole = CStr(Val(sWhole) + Math.Sign(dVal))
                         sDecimPart = ""
                     End If
                 End If
             End If
             ' Putting both halves back together
-            RoundAdv = Val(lWhole & sDecimPart)
+            RoundAdv = Val(sWhole & sDecimPart)
         Catch ex As Exception
             Debug.WriteLine("ERR-RoundAdv " & ex.Message)
         End Try
